@@ -1,0 +1,95 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class frmLookupMT
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    Private mainMenu1 As System.Windows.Forms.MainMenu
+    Friend WithEvents btnBack As System.Windows.Forms.Button
+    Friend WithEvents txtPartNumber As System.Windows.Forms.TextBox
+    Friend WithEvents dgParts As System.Windows.Forms.DataGrid
+    Friend WithEvents btnLookup As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.mainMenu1 = New System.Windows.Forms.MainMenu
+        Me.btnBack = New System.Windows.Forms.Button
+        Me.txtPartNumber = New System.Windows.Forms.TextBox
+        Me.dgParts = New System.Windows.Forms.DataGrid
+        Me.btnLookup = New System.Windows.Forms.Button
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.SuspendLayout()
+        '
+        'btnBack
+        '
+        Me.btnBack.Location = New System.Drawing.Point(3, 226)
+        Me.btnBack.Name = "btnBack"
+        Me.btnBack.Size = New System.Drawing.Size(224, 44)
+        Me.btnBack.TabIndex = 21
+        Me.btnBack.Text = "Back"
+        '
+        'txtPartNumber
+        '
+        Me.txtPartNumber.Location = New System.Drawing.Point(3, 31)
+        Me.txtPartNumber.Name = "txtPartNumber"
+        Me.txtPartNumber.Size = New System.Drawing.Size(224, 23)
+        Me.txtPartNumber.TabIndex = 18
+        '
+        'dgParts
+        '
+        Me.dgParts.BackgroundColor = System.Drawing.Color.FromArgb(CType(128, Byte), CType(128, Byte), CType(128, Byte))
+        Me.dgParts.Location = New System.Drawing.Point(3, 60)
+        Me.dgParts.Name = "dgParts"
+        Me.dgParts.Size = New System.Drawing.Size(224, 160)
+        Me.dgParts.TabIndex = 20
+        '
+        'btnLookup
+        '
+        Me.btnLookup.Location = New System.Drawing.Point(121, 1)
+        Me.btnLookup.Name = "btnLookup"
+        Me.btnLookup.Size = New System.Drawing.Size(106, 24)
+        Me.btnLookup.TabIndex = 19
+        Me.btnLookup.Text = "Lookup"
+        '
+        'Label3
+        '
+        Me.Label3.Location = New System.Drawing.Point(3, 6)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(98, 19)
+        Me.Label3.Text = "Part Number:"
+        '
+        'frmLookupMT
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
+        Me.AutoScroll = True
+        Me.ClientSize = New System.Drawing.Size(638, 455)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.btnBack)
+        Me.Controls.Add(Me.txtPartNumber)
+        Me.Controls.Add(Me.dgParts)
+        Me.Controls.Add(Me.btnLookup)
+        Me.Controls.Add(Me.Label3)
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmLookupMT"
+        Me.Text = "frmLookupMT"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class
