@@ -108,7 +108,8 @@ Public Class frmCount
                 ' The location stays in its box after the scan and is reused by every later count
                 ' until another location is scanned.
                 txtLocation.Text = Strings.Right(BC, Len(BC) - 2)
-                If txtLocation.Text <> "" And txtPartNumber.Text <> "" Then
+                ' The part box still holds this location scan, so only a part left in it is counted.
+                If txtLocation.Text <> "" And txtPartNumber.Text <> BC Then
                     CallCount()
                 End If
             Else

@@ -30,10 +30,14 @@ Public Class frmMainMenu
     Private Loading As Boolean = False
 
     Public Shared CurrentUser, ScannerID As String
+    ''' <summary>
+    ''' The plant whose stock the screens work on, from the logged-in user's row.
+    ''' </summary>
+    Public Shared LocationID As String
 
     Public Sub LoadConnectionString()
         Loading = True
-        Dim ConfigFile As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase) + "\" + "config.txt"
+        Dim ConfigFile As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) + "\" + "config.txt"
         Try
             If System.IO.File.Exists(ConfigFile) Then
                 Dim input As String

@@ -1,0 +1,88 @@
+Imports System.Data.SqlClient
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+
+''' <summary>
+''' Starts the SQL Server stand-in on a free loopback port with a new database, once for the run,
+''' and points the program at it.
+''' </summary>
+Public Class Database
+    Implements IDisposable
+
+    Private Server As Process
+
+    Public Sub New()
+        Dim Root As String = AppDomain.CurrentDomain.BaseDirectory
+        While Not Directory.Exists(Path.Combine(Root, "stubs"))
+            Root = Path.GetDirectoryName(Root.TrimEnd(Path.DirectorySeparatorChar))
+        End While
+        Dim Probe As New TcpListener(IPAddress.Loopback, 0)
+        Probe.Start()
+        Dim Port As Integer = CType(Probe.LocalEndpoint, IPEndPoint).Port
+        Probe.Stop()
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "selrira-test-" & Guid.NewGuid().ToString("N"))
+        Dim Info As New ProcessStartInfo("dotnet", String.Format("""{0}"" {1} ""{2}"" ""{3}""", _
+            Path.Combine(Root, "stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll"), Port, Folder, Path.Combine(Root, "db/schema.sql")))
+        Info.UseShellExecute = False
+        Info.RedirectStandardOutput = True
+        Server = Process.Start(Info)
+        If Not Server.StandardOutput.ReadLine().Contains("listening") Then Throw New Exception("The SQL Server stand-in did not start.")
+        frmMainMenu.ConnectionString = "Data Source=127.0.0.1," & Port & ";Initial Catalog=master;User ID=test;Password=test;Encrypt=False"
+        frmMainMenu.ScannerID = "TEST"
+    End Sub
+
+    ''' <summary>
+    ''' Runs SQL on the stand-in and returns the first column of the first row, if any.
+    ''' </summary>
+    Public Shared Function Sql(ByVal Text As String) As Object
+        Using cn As New SqlConnection(frmMainMenu.ConnectionString)
+            cn.Open()
+            Return New SqlCommand(Text, cn).ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Types the text into a box and presses Enter, as a user or a keyboard-wedge scanner does.
+    ''' </summary>
+    Public Shared Sub Enter(ByVal Box As TextBox, ByVal Text As String)
+        Box.Text = Text
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Box, New Object() {New KeyPressEventArgs(Chr(13))})
+    End Sub
+
+    ''' <summary>
+    ''' Runs an action of a screen, answering each message box it shows with the next answer
+    ''' (OK once the answers run out), and returns the texts of the boxes it showed.
+    ''' </summary>
+    Public Shared Function Answer(ByVal Action As Action, ByVal ParamArray Answers() As DialogResult) As List(Of String)
+        Dim Shown As New List(Of String)
+        Dim Timer As New Timer
+        Timer.Interval = 50
+        AddHandler Timer.Tick, Sub()
+                                   For Each F As Form In Application.OpenForms
+                                       If F.Modal Then
+                                           Shown.Add(F.Text & ": " & CStr(F.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F)))
+                                           F.DialogResult = If(Shown.Count <= Answers.Length, Answers(Shown.Count - 1), DialogResult.OK)
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        Timer.Start()
+        Try
+            Action()
+        Finally
+            Timer.Dispose()
+        End Try
+        Return Shown
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not Server.HasExited Then Server.Kill()
+    End Sub
+End Class
+
+<CollectionDefinition("Database")>
+Public Class DatabaseCollection
+    Implements ICollectionFixture(Of Database)
+End Class
