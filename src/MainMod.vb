@@ -219,4 +219,118 @@ Module MainMod
     End Function
 #End Region
 
+#Region "Locations and quantities"
+    ''' <summary>
+    ''' Whether Code is a bin location of that type ("MT", "FG", "Fabric") at the user's location.
+    ''' </summary>
+    Public Function ValidLocation(ByVal Code As String, ByVal Type As String) As Boolean
+        Return GetValue(GetScalar("SELECT COUNT(*) FROM BinLocation WHERE Code=@Code AND BinType=@Type AND LocationID=@LocationID", _
+            Param("@Code", SqlDbType.VarChar, Code), Param("@Type", SqlDbType.VarChar, Type))) > 0
+    End Function
+
+    ''' <summary>
+    ''' Adds the changes to a part's quantities at a location, and notes the source and transaction.
+    ''' </summary>
+    Public Function UpdatePartQtyShort(ByVal PartID As Long, ByVal LocationID As Long, ByVal Source As String, ByVal TranID As Long, ByVal QtyOnHand As Double, ByVal QtyShort As Double, ByVal QtyOnOrder As Double) As String
+        Return RunSQL("UPDATE PartQty SET QtyOnHand=QtyOnHand+@QtyOnHand,QtyShort=QtyShort+@QtyShort,QtyOnOrder=QtyOnOrder+@QtyOnOrder,Source=@Source,TranID=@TranID,EditedDate=GETDATE() WHERE PartID=@PartID AND LocationID=@PartLocationID" & _
+            " IF @@ROWCOUNT=0 INSERT INTO PartQty (PartID,LocationID,QtyOnHand,QtyShort,QtyOnOrder,Source,TranID,EditedDate) VALUES (@PartID,@PartLocationID,@QtyOnHand,@QtyShort,@QtyOnOrder,@Source,@TranID,GETDATE())", 0, _
+            Param("@PartID", SqlDbType.BigInt, PartID), Param("@PartLocationID", SqlDbType.BigInt, LocationID), Param("@Source", SqlDbType.VarChar, Source), Param("@TranID", SqlDbType.BigInt, TranID), _
+            Param("@QtyOnHand", SqlDbType.Float, QtyOnHand), Param("@QtyShort", SqlDbType.Float, QtyShort), Param("@QtyOnOrder", SqlDbType.Float, QtyOnOrder))
+    End Function
+
+    ''' <summary>
+    ''' The items of a transfer that leaves the user's location, as table TRANSFER: the quantity
+    ''' to transfer, the quantity still needed (less what is shipped and what scans have taken),
+    ''' part number, description, shipped quantity, TransferItems.ID and PartID.
+    ''' </summary>
+    Public Function GetTransferDSOut(ByVal TransferID As String) As DataSet
+        Return GetDS("SELECT TransferItems.TransferQty,TransferItems.TransferQty-ISNULL(TransferItems.ShippedQty,0)-ISNULL(Scans.ScanQty,0) AS QtyNeeded,Part.Name AS PartName,Part.Description AS PartDescription," & _
+            "ISNULL(TransferItems.ShippedQty,0) AS ShippedQty,TransferItems.ID AS TransferItemsID,TransferItems.PartID" & _
+            " FROM Transfers INNER JOIN TransferItems ON Transfers.ID=TransferItems.TransferID LEFT JOIN Part ON TransferItems.PartID=Part.ID" & _
+            " LEFT JOIN (SELECT LocationID,TranID,SUM(Qty*-1) AS ScanQty FROM ScanDataLog WHERE TranType='TX' AND TxfrLoaded=0 GROUP BY LocationID,TranID) Scans ON TransferItems.ID=Scans.TranID AND Transfers.LocationFromID=Scans.LocationID" & _
+            " WHERE CAST(Transfers.ID AS VARCHAR)=@TransferID AND Transfers.LocationFromID=@LocationID ORDER BY TransferItems.Row", "TRANSFER", Param("@TransferID", SqlDbType.VarChar, TransferID))
+    End Function
+#End Region
+
+#Region "Master Tickets"
+    Private Const SCAN_LOG_SQL As String = "INSERT INTO ScanDataLog (PartType,TranType,TranDate,LocationID,TranID,SN,PartID,QtyOrig,QtyNew,Qty,LocOrig,LocNew,ScannerID,TxfrLoaded,EnteredBy,EnteredDate,EditedBy,EditedDate)" & _
+        " VALUES (@PartType,@TranType,GETDATE(),@LocationID,@TranID,@SN,@PartID,@QtyOrig,@QtyNew,@Qty,@LocOrig,@LocNew,@ScannerID,0,@EnteredBy,GETDATE(),@EnteredBy,GETDATE());"
+
+    ''' <summary>
+    ''' The parameters of SCAN_LOG_SQL.
+    ''' </summary>
+    Private Function ScanLogParams(ByVal PartType As String, ByVal TranType As String, ByVal TranID As Long, ByVal SN As String, ByVal PartID As Long, ByVal QtyOrig As Double, ByVal QtyNew As Double, ByVal Qty As Double, ByVal LocOrig As String, ByVal LocNew As String) As List(Of SqlParameter)
+        Return New List(Of SqlParameter)(New SqlParameter() {Param("@PartType", SqlDbType.VarChar, PartType), Param("@TranType", SqlDbType.VarChar, TranType), Param("@TranID", SqlDbType.BigInt, TranID), _
+            SNParam(SN), Param("@PartID", SqlDbType.BigInt, PartID), Param("@QtyOrig", SqlDbType.Float, QtyOrig), Param("@QtyNew", SqlDbType.Float, QtyNew), Param("@Qty", SqlDbType.Float, Qty), _
+            Param("@LocOrig", SqlDbType.VarChar, LocOrig), Param("@LocNew", SqlDbType.VarChar, LocNew), Param("@ScannerID", SqlDbType.VarChar, frmMainMenu.ScannerID), Param("@EnteredBy", SqlDbType.VarChar, frmMainMenu.CurrentUser)})
+    End Function
+
+    ''' <summary>
+    ''' The ticket's row at the user's location, or Nothing with the reason when there is none or
+    ''' it is deleted.
+    ''' </summary>
+    Private Function GetMasterTicket(ByVal SN As String, ByRef Reason As String) As DataRow
+        Dim ds As DataSet = GetDS("SELECT ID,PartID,Qty,ISNULL(Location,'') AS Location,ISNULL(Deleted,0) AS Deleted FROM PartSNMasterTicket WHERE CAST(ID AS VARCHAR)=@SN AND LocationID=@LocationID", "PartSNMasterTicket", SNParam(SN))
+        Reason = ""
+        If ds.Tables(0).Rows.Count = 0 Then
+            Reason = "Master Ticket Not Found."
+        ElseIf CBool(ds.Tables(0).Rows(0)("Deleted")) Then
+            Reason = "Master Ticket Deleted."
+        Else
+            Return ds.Tables(0).Rows(0)
+        End If
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Sets the ticket's quantity (QtyNew, or as it is when Nothing) and location (LocNew, or as
+    ''' it is when Nothing), and logs the change as TranType.
+    ''' </summary>
+    Private Function ChangeMasterTicket(ByVal SN As String, ByVal TranType As String, ByVal TranID As Long, ByVal QtyNew As Object, ByVal LocNew As String) As String
+        Dim Reason As String = ""
+        Dim Ticket As DataRow = GetMasterTicket(SN, Reason)
+        If Ticket Is Nothing Then Return Reason
+        If QtyNew Is Nothing Then QtyNew = Ticket("Qty")
+        If LocNew Is Nothing Then LocNew = Ticket("Location")
+        Dim Params As List(Of SqlParameter) = ScanLogParams("MT", TranType, TranID, SN, Ticket("PartID"), Ticket("Qty"), QtyNew, QtyNew - Ticket("Qty"), Ticket("Location"), LocNew)
+        Params.Add(Param("@Location", SqlDbType.VarChar, LocNew))
+        Return RunSQL(SCAN_LOG_SQL & " UPDATE PartSNMasterTicket SET Qty=@QtyNew,Location=@Location,EditedBy=@EnteredBy,EditedDate=GETDATE() WHERE ID=@SN;", 0, Params.ToArray())
+    End Function
+
+    Public Function CheckOutMT(ByVal SN As String, ByVal PartID As String, ByVal TicketQty As String, ByVal Qty As String, ByVal WorkstationID As Long, ByVal WorkstationName As String) As String
+        If GetValue(Qty) <= 0 Or GetValue(Qty) > GetValue(TicketQty) Then Return "Check Out Qty must be more than 0 and no more than the Master Ticket Qty."
+        Return ChangeMasterTicket(SN, frmMainMenu.CHECKOUT_TYPE, WorkstationID, GetValue(TicketQty) - GetValue(Qty), WorkstationName)
+    End Function
+
+    Public Function CheckInMT(ByVal SN As String, ByVal PartID As String, ByVal TicketQty As String, ByVal Qty As String, ByVal WorkstationID As Long, ByVal WorkstationName As String) As String
+        If GetValue(Qty) <= 0 Then Return "Check In Qty must be more than 0."
+        Return ChangeMasterTicket(SN, frmMainMenu.CHECKIN_TYPE, WorkstationID, GetValue(TicketQty) + GetValue(Qty), WorkstationName)
+    End Function
+
+    Public Function UpdateLocationMT(ByVal SN As String, ByVal Location As String, ByVal ReasonID As Long) As String
+        Return ChangeMasterTicket(SN, "LU", ReasonID, Nothing, Location)
+    End Function
+
+    Public Function UpdateQuantityMT(ByVal SN As String, ByVal PartID As String, ByVal TicketQty As String, ByVal NewQty As String, ByVal ReasonID As Long) As String
+        If Not IsNumeric(NewQty) OrElse GetValue(NewQty) < 0 Then Return "New Qty must be a number of 0 or more."
+        Return ChangeMasterTicket(SN, "QU", ReasonID, GetValue(NewQty), Nothing)
+    End Function
+
+    Public Function CountMT(ByVal SN As String, ByVal Location As String, ByVal Qty As Double) As String
+        Dim Msg As String = ChangeMasterTicket(SN, "CT", 0, Qty, Location)
+        If Msg = "" Then Msg = RunSQL("UPDATE PartSNMasterTicket SET CountedDate=GETDATE() WHERE ID=@SN", 0, SNParam(SN))
+        Return Msg
+    End Function
+
+    ''' <summary>
+    ''' Where a part's tickets are at the user's location, as table PARTS: location, tickets,
+    ''' quantity and part.
+    ''' </summary>
+    Public Function GetMTPartByLocationDS(ByVal PartNumber As String) As DataSet
+        Return GetDS("SELECT ISNULL(PartSNMasterTicket.Location,'') AS Location,COUNT(*) AS Tickets,SUM(PartSNMasterTicket.Qty) AS Qty,Part.Name AS Part" & _
+            " FROM PartSNMasterTicket INNER JOIN Part ON PartSNMasterTicket.PartID=Part.ID WHERE Part.Name=@PartNumber AND PartSNMasterTicket.LocationID=@LocationID AND ISNULL(PartSNMasterTicket.Deleted,0)=0" & _
+            " GROUP BY PartSNMasterTicket.Location,Part.Name ORDER BY PartSNMasterTicket.Location", "PARTS", Param("@PartNumber", SqlDbType.VarChar, PartNumber))
+    End Function
+#End Region
+
 End Module

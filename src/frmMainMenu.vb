@@ -14,6 +14,8 @@ Public Class frmMainMenu
     Public Shared LINE_HEADER As String = "LIN"
     Public Shared ROW_HEADER As String = "ROW"
     Public Shared COMPLETE_BC As String = "COMPLETE"
+    Public Shared MT_HEADER As String = "MT"
+    Public Shared TRANSFER_HEADER As String = "TR"
 
     Public Shared CHECKIN_TYPE As String = "I"
     Public Shared CHECKOUT_TYPE As String = "O"
@@ -34,6 +36,10 @@ Public Class frmMainMenu
     ''' The plant whose stock the screens work on, from the logged-in user's row.
     ''' </summary>
     Public Shared LocationID As String
+    ''' <summary>
+    ''' The program runs on a scanner, so the screens start its reader; their Enter keys work either way.
+    ''' </summary>
+    Public Shared SCANNERLIVE As Boolean = True
 
     Public Sub LoadConnectionString()
         Loading = True

@@ -31,7 +31,42 @@ Public Class Database
         If Not Server.StandardOutput.ReadLine().Contains("listening") Then Throw New Exception("The SQL Server stand-in did not start.")
         frmMainMenu.ConnectionString = "Data Source=127.0.0.1," & Port & ";Initial Catalog=master;User ID=test;Password=test;Encrypt=False"
         frmMainMenu.ScannerID = "TEST"
+        Console.SetIn(Scanner)
     End Sub
+
+    ''' <summary>
+    ''' The program's standard input, where each line is a scanner read.
+    ''' </summary>
+    Private Class ScannerInput
+        Inherits TextReader
+        Public ReadOnly Lines As New Concurrent.BlockingCollection(Of String)
+        Public Overrides Function ReadLine() As String
+            Return Lines.Take()
+        End Function
+    End Class
+
+    Private Shared ReadOnly Scanner As New ScannerInput
+
+    ''' <summary>
+    ''' Reads a barcode with the scanner, and lets the screens handle it.
+    ''' </summary>
+    Public Shared Sub Scan(ByVal Text As String)
+        Scanner.Lines.Add(Text)
+        For i As Integer = 1 To 30
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Opens a screen as its menu button does, and activates it as the window manager would.
+    ''' </summary>
+    Public Shared Function Open(Of T As Form)(ByVal MenuButton As Button) As T
+        MenuButton.PerformClick()
+        Dim Screen As T = Application.OpenForms.OfType(Of T).Last()
+        GetType(Form).GetMethod("OnActivated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Screen, New Object() {EventArgs.Empty})
+        Return Screen
+    End Function
 
     ''' <summary>
     ''' Runs SQL on the stand-in and returns the first column of the first row, if any.
@@ -76,6 +111,14 @@ Public Class Database
         End Try
         Return Shown
     End Function
+
+    ''' <summary>
+    ''' Leaves a screen as the user does: it is deactivated, which stops its reader, and closed.
+    ''' </summary>
+    Public Shared Sub Close(ByVal Screen As Form)
+        GetType(Form).GetMethod("OnDeactivate", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Screen, New Object() {EventArgs.Empty})
+        Screen.Dispose()
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not Server.HasExited Then Server.Kill()

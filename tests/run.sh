@@ -4,7 +4,7 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 dotnet build stubs/SqlServer
-dotnet build tests
+dotnet build tests -c Release
 packages=$(dotnet nuget locals global-packages --list | sed 's/^[^:]*: //')
 export MONO_IOMAP=all
-xvfb-run -a timeout 900 mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Debug/net48/SelriRa.Tests.dll
+xvfb-run -a timeout 900 mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Release/net48/SelriRa.Tests.dll
