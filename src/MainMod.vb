@@ -333,4 +333,57 @@ Module MainMod
     End Function
 #End Region
 
+#Region "Fabric"
+    ''' <summary>
+    ''' Sets columns of a roll at the user's location; "Roll Not Found." when there is none, and
+    ''' Refuse's reason when the roll's row meets it.
+    ''' </summary>
+    Private Function UpdateRoll(ByVal SN As String, ByVal SetColumns As String, ByVal Refuse As Func(Of DataRow, String), ByVal ParamArray Params() As SqlParameter) As String
+        Dim ds As DataSet = GetDS("SELECT ScheduleID,EmptyDate FROM PartSN WHERE CAST(ID AS VARCHAR)=@SN AND LocationID=@LocationID", "PartSN", SNParam(SN))
+        If ds.Tables(0).Rows.Count = 0 Then Return "Roll Not Found."
+        Dim Reason As String = Refuse(ds.Tables(0).Rows(0))
+        If Reason <> "" Then Return Reason
+        Dim AllParams As New List(Of SqlParameter)(Params)
+        AllParams.Add(SNParam(SN))
+        Return RunSQL("UPDATE PartSN SET " & SetColumns & ",EditedDate=GETDATE() WHERE CAST(ID AS VARCHAR)=@SN AND LocationID=@LocationID", 0, AllParams.ToArray())
+    End Function
+
+    Private Function NotEmptyOrCheckedOut(ByVal Roll As DataRow) As String
+        If Not IsDBNull(Roll("EmptyDate")) Then Return "Roll Is Empty."
+        If Not IsDBNull(Roll("ScheduleID")) Then Return "Roll Already Checked Out."
+        Return ""
+    End Function
+
+    Public Function FabricCountBC(ByVal Location As String, ByVal SN As String) As String
+        Return CountBC(Location, SN, False)
+    End Function
+
+    Public Function FabricSetLocation(ByVal SN As String, ByVal Location As String) As String
+        Return UpdateRoll(SN, "Bin=@Location", Function(Roll) "", Param("@Location", SqlDbType.VarChar, Location))
+    End Function
+
+    ''' <summary>
+    ''' Checks a roll out at a location to a production schedule.
+    ''' </summary>
+    Public Function CheckOutFabric(ByVal SN As String, ByVal Location As String, ByVal ScheduleID As String) As String
+        Return UpdateRoll(SN, "Bin=@Location,ScheduleID=@ScheduleID,CheckOutDate=GETDATE()", AddressOf NotEmptyOrCheckedOut, _
+            Param("@Location", SqlDbType.VarChar, Location), Param("@ScheduleID", SqlDbType.VarChar, ScheduleID))
+    End Function
+
+    ''' <summary>
+    ''' Checks in a roll that is used up: it is empty, with no quantity left.
+    ''' </summary>
+    Public Function CheckInFabricEmptyRoll(ByVal SN As String) As String
+        Return UpdateRoll(SN, "Qty=0,EmptyDate=GETDATE()", Function(Roll) If(IsDBNull(Roll("EmptyDate")), "", "Roll Already Empty."))
+    End Function
+
+    ''' <summary>
+    ''' A roll's item, location, quantity and schedule, as table PartLocation.
+    ''' </summary>
+    Public Function FabricGetPartDS(ByVal SN As String) As DataSet
+        Return GetDS("SELECT Part.Name AS Item,PartSN.Bin AS Location,PartSN.Qty,PartSN.ScheduleID FROM PartSN INNER JOIN Part ON PartSN.PartID=Part.ID" & _
+            " WHERE CAST(PartSN.ID AS VARCHAR)=@SN AND PartSN.LocationID=@LocationID", "PartLocation", SNParam(SN))
+    End Function
+#End Region
+
 End Module

@@ -78,7 +78,8 @@ Public Class frmFabricCount
                 End If
             ElseIf Strings.Left(BC, 2) = frmMainMenu.LOCATION_HEADER Then
                 txtLocation.Text = Strings.Right(BC, Len(BC) - 2)
-                If txtLocation.Text <> "" And txtPartNumber.Text <> "" Then
+                ' The part box still holds this location scan, so only a part left in it is counted.
+                If txtLocation.Text <> "" And txtPartNumber.Text <> BC Then
                     CallCount()
                 End If
             Else

@@ -16,6 +16,7 @@ Public Class frmMainMenu
     Public Shared COMPLETE_BC As String = "COMPLETE"
     Public Shared MT_HEADER As String = "MT"
     Public Shared TRANSFER_HEADER As String = "TR"
+    Public Shared FABRIC_SN_HEADER As String = "FR"
 
     Public Shared CHECKIN_TYPE As String = "I"
     Public Shared CHECKOUT_TYPE As String = "O"
