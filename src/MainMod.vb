@@ -118,8 +118,8 @@ Module MainMod
 
     Public Function CountBC(ByVal Location As String, ByVal SN As String, ByVal UpdateItemBin As Boolean) As String
         If Location = "" Then Return "No Location Scanned."
-        Dim SQL As String = "UPDATE PartSN SET Bin=@Location,CountedDate=GETDATE(),EditedDate=GETDATE() WHERE CAST(ID AS VARCHAR)=@SN AND LocationID=@LocationID;"
-        If UpdateItemBin Then SQL &= "UPDATE Part SET Bin=@Location WHERE ID IN (SELECT PartID FROM PartSN WHERE CAST(ID AS VARCHAR)=@SN AND LocationID=@LocationID);"
+        Dim SQL As String = "UPDATE PartSN SET Bin=@Location,CountedDate=GETDATE(),EditedDate=GETDATE() WHERE (CAST(ID AS VARCHAR)=@SN OR ALU=@SN) AND LocationID=@LocationID;"
+        If UpdateItemBin Then SQL &= "UPDATE Part SET Bin=@Location WHERE ID IN (SELECT PartID FROM PartSN WHERE (CAST(ID AS VARCHAR)=@SN OR ALU=@SN) AND LocationID=@LocationID);"
         Dim Affected As Integer
         Dim Msg As String = RunSQL(SQL, Affected, SNParam(SN), Param("@Location", SqlDbType.VarChar, Location))
         If Msg = "" And Affected = 0 Then Msg = "Roll Not Found."
@@ -238,17 +238,22 @@ Module MainMod
             Param("@QtyOnHand", SqlDbType.Float, QtyOnHand), Param("@QtyShort", SqlDbType.Float, QtyShort), Param("@QtyOnOrder", SqlDbType.Float, QtyOnOrder))
     End Function
 
-    ''' <summary>
-    ''' The items of a transfer that leaves the user's location, as table TRANSFER: the quantity
-    ''' to transfer, the quantity still needed (less what is shipped and what scans have taken),
-    ''' part number, description, shipped quantity, TransferItems.ID and PartID.
-    ''' </summary>
     Public Function GetTransferDSOut(ByVal TransferID As String) As DataSet
+        Return GetTransferDS(TransferID, "LocationFromID")
+    End Function
+
+    ''' <summary>
+    ''' The items of a transfer that leaves (Side LocationFromID) or comes to (LocationToID) the
+    ''' user's location, as table TRANSFER: the quantity to transfer, the quantity still needed
+    ''' (less what is shipped and what the scans there have taken), part number, description,
+    ''' shipped quantity, TransferItems.ID and PartID.
+    ''' </summary>
+    Private Function GetTransferDS(ByVal TransferID As String, ByVal Side As String) As DataSet
         Return GetDS("SELECT TransferItems.TransferQty,TransferItems.TransferQty-ISNULL(TransferItems.ShippedQty,0)-ISNULL(Scans.ScanQty,0) AS QtyNeeded,Part.Name AS PartName,Part.Description AS PartDescription," & _
             "ISNULL(TransferItems.ShippedQty,0) AS ShippedQty,TransferItems.ID AS TransferItemsID,TransferItems.PartID" & _
             " FROM Transfers INNER JOIN TransferItems ON Transfers.ID=TransferItems.TransferID LEFT JOIN Part ON TransferItems.PartID=Part.ID" & _
-            " LEFT JOIN (SELECT LocationID,TranID,SUM(Qty*-1) AS ScanQty FROM ScanDataLog WHERE TranType='TX' AND TxfrLoaded=0 GROUP BY LocationID,TranID) Scans ON TransferItems.ID=Scans.TranID AND Transfers.LocationFromID=Scans.LocationID" & _
-            " WHERE CAST(Transfers.ID AS VARCHAR)=@TransferID AND Transfers.LocationFromID=@LocationID ORDER BY TransferItems.Row", "TRANSFER", Param("@TransferID", SqlDbType.VarChar, TransferID))
+            " LEFT JOIN (SELECT LocationID,TranID,SUM(Qty*-1) AS ScanQty FROM ScanDataLog WHERE TranType='TX' AND TxfrLoaded=0 GROUP BY LocationID,TranID) Scans ON TransferItems.ID=Scans.TranID AND Transfers." & Side & "=Scans.LocationID" & _
+            " WHERE CAST(Transfers.ID AS VARCHAR)=@TransferID AND Transfers." & Side & "=@LocationID ORDER BY TransferItems.Row", "TRANSFER", Param("@TransferID", SqlDbType.VarChar, TransferID))
     End Function
 #End Region
 
@@ -339,13 +344,13 @@ Module MainMod
     ''' Refuse's reason when the roll's row meets it.
     ''' </summary>
     Private Function UpdateRoll(ByVal SN As String, ByVal SetColumns As String, ByVal Refuse As Func(Of DataRow, String), ByVal ParamArray Params() As SqlParameter) As String
-        Dim ds As DataSet = GetDS("SELECT ScheduleID,EmptyDate FROM PartSN WHERE CAST(ID AS VARCHAR)=@SN AND LocationID=@LocationID", "PartSN", SNParam(SN))
+        Dim ds As DataSet = GetDS("SELECT ScheduleID,EmptyDate FROM PartSN WHERE (CAST(ID AS VARCHAR)=@SN OR ALU=@SN) AND LocationID=@LocationID", "PartSN", SNParam(SN))
         If ds.Tables(0).Rows.Count = 0 Then Return "Roll Not Found."
         Dim Reason As String = Refuse(ds.Tables(0).Rows(0))
         If Reason <> "" Then Return Reason
         Dim AllParams As New List(Of SqlParameter)(Params)
         AllParams.Add(SNParam(SN))
-        Return RunSQL("UPDATE PartSN SET " & SetColumns & ",EditedDate=GETDATE() WHERE CAST(ID AS VARCHAR)=@SN AND LocationID=@LocationID", 0, AllParams.ToArray())
+        Return RunSQL("UPDATE PartSN SET " & SetColumns & ",EditedDate=GETDATE() WHERE (CAST(ID AS VARCHAR)=@SN OR ALU=@SN) AND LocationID=@LocationID", 0, AllParams.ToArray())
     End Function
 
     Private Function NotEmptyOrCheckedOut(ByVal Roll As DataRow) As String
@@ -383,6 +388,52 @@ Module MainMod
     Public Function FabricGetPartDS(ByVal SN As String) As DataSet
         Return GetDS("SELECT Part.Name AS Item,PartSN.Bin AS Location,PartSN.Qty,PartSN.ScheduleID FROM PartSN INNER JOIN Part ON PartSN.PartID=Part.ID" & _
             " WHERE CAST(PartSN.ID AS VARCHAR)=@SN AND PartSN.LocationID=@LocationID", "PartLocation", SNParam(SN))
+    End Function
+#End Region
+
+#Region "Finished Goods"
+    Public Function GetTransferDSIn(ByVal TransferID As String) As DataSet
+        Return GetTransferDS(TransferID, "LocationToID")
+    End Function
+
+    ''' <summary>
+    ''' The lines of a load, as table PICKLIST: stop, LO, quantity still needed (less what is
+    ''' shipped and back-ordered), part number, description, item ID, LoadItems.ID, Part.ID and
+    ''' back-order quantity.
+    ''' </summary>
+    Public Function GetLoadSheetDS(ByVal LoadID As String) As DataSet
+        Return GetDS("SELECT LoadItems.Stop,LoadItems.LO,LoadItems.Qty-ISNULL(LoadItems.ShipQty,0)-ISNULL(LoadItems.BOQty,0) AS QtyNeeded,Part.Name AS PartNumber,Part.Description," & _
+            "LoadItems.PartID AS ItemID,LoadItems.ID AS LoadItemID,Part.ID AS PartID,ISNULL(LoadItems.BOQty,0) AS BOQty" & _
+            " FROM LoadItems INNER JOIN Part ON LoadItems.PartID=Part.ID WHERE CAST(LoadItems.LoadID AS VARCHAR)=@LoadID ORDER BY LoadItems.Stop,LoadItems.LO", _
+            "PICKLIST", Param("@LoadID", SqlDbType.VarChar, LoadID))
+    End Function
+
+    Public Function ChangeBOQty(ByVal PartID As Long, ByVal LoadItemID As Long, ByVal NewBO As Double) As String
+        If NewBO < 0 Then Return "Back Order Qty cannot be below 0."
+        Dim Affected As Integer
+        Dim Msg As String = RunSQL("UPDATE LoadItems SET BOQty=@BOQty,EditedDate=GETDATE() WHERE ID=@LoadItemID AND PartID=@PartID", Affected, _
+            Param("@BOQty", SqlDbType.Float, NewBO), Param("@LoadItemID", SqlDbType.BigInt, LoadItemID), Param("@PartID", SqlDbType.BigInt, PartID))
+        If Msg = "" And Affected = 0 Then Msg = "Load Item Not Found."
+        Return Msg
+    End Function
+
+    Public Function UpdateLocationFG(ByVal SN As String, ByVal Location As String, ByVal ReasonID As Long) As String
+        Dim Msg As String = FabricSetLocation(SN, Location)
+        If Msg = "" Then Msg = RunSQL(SCAN_LOG_SQL, 0, ScanLogParams("FG", "LU", ReasonID, SN, 0, 0, 0, 0, "", Location).ToArray())
+        Return Msg
+    End Function
+
+    Public Function CountFG(ByVal SN As String, ByVal Location As String) As String
+        Return CountBC(Location, SN, False)
+    End Function
+
+    ''' <summary>
+    ''' Where a part's serials are at the user's location, as table PARTS: location, quantity, part.
+    ''' </summary>
+    Public Function GetFGPartByLocationDS(ByVal PartNumber As String) As DataSet
+        Return GetDS("SELECT ISNULL(PartSN.Bin,'') AS Location,COUNT(*) AS Qty,Part.Name AS Part FROM PartSN INNER JOIN Part ON PartSN.PartID=Part.ID" & _
+            " WHERE Part.Name=@PartNumber AND PartSN.LocationID=@LocationID AND ISNULL(PartSN.Deleted,0)=0 AND ISNULL(PartSN.Shipped,0)=0" & _
+            " GROUP BY PartSN.Bin,Part.Name ORDER BY PartSN.Bin", "PARTS", Param("@PartNumber", SqlDbType.VarChar, PartNumber))
     End Function
 #End Region
 

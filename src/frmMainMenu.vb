@@ -17,6 +17,8 @@ Public Class frmMainMenu
     Public Shared MT_HEADER As String = "MT"
     Public Shared TRANSFER_HEADER As String = "TR"
     Public Shared FABRIC_SN_HEADER As String = "FR"
+    Public Shared FG_HEADER As String = "FG"
+    Public Shared SHIPLOAD_HEADER As String = "SL"
 
     Public Shared CHECKIN_TYPE As String = "I"
     Public Shared CHECKOUT_TYPE As String = "O"

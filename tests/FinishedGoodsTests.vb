@@ -1,0 +1,91 @@
+''' <summary>
+''' The Finished Goods menu and its screens, with typed input and scanner reads.
+''' </summary>
+<Collection("Database")>
+Public Class FinishedGoodsTests
+    Private ReadOnly Menu As New frmMenu_FinishedGoods
+
+    Public Sub New(ByVal Db As Database)
+        Database.Sql("DELETE FROM Users; DELETE FROM PartSN; DELETE FROM Part; DELETE FROM BinLocation; DELETE FROM AdjustmentReason; DELETE FROM LoadItems;" & _
+            "DELETE FROM Transfers; DELETE FROM TransferItems; DELETE FROM ScanDataLog; DELETE FROM PartQty;" & _
+            "INSERT INTO Users (UserID,LocationID) VALUES ('jsmith',1);" & _
+            "INSERT INTO Part (ID,Name,Description) VALUES (30,'SOFA1','Sofa'),(31,'CHAIR1','Chair');" & _
+            "INSERT INTO PartSN (ID,PartID,LocationID,ALU,Qty,Bin,ScannedDate) VALUES (401,30,1,'FA401',1,'F-01',GETDATE()),(402,30,1,'FA402',1,'F-01',GETDATE()),(403,31,1,'FA403',1,'F-01',GETDATE()),(409,30,2,'FA409',1,'F-01',GETDATE());" & _
+            "INSERT INTO BinLocation (LocationID,Code,BinType) VALUES (1,'F-01','FG'),(1,'F-02','FG'),(1,'M-01','MT');" & _
+            "INSERT INTO AdjustmentReason (ID,Name) VALUES (1,'Moved');" & _
+            "INSERT INTO Transfers (ID,LocationFromID,LocationToID) VALUES (600,1,2);" & _
+            "INSERT INTO TransferItems (ID,TransferID,Row,PartID,TransferQty,ShippedQty) VALUES (6,600,1,30,2,0);" & _
+            "INSERT INTO LoadItems (ID,LoadID,Stop,LO,PartID,Qty,ShipQty,BOQty) VALUES (7,700,1,1,30,3,1,0);")
+        MainMod.UserLogin("jsmith")
+        Menu.Show()
+    End Sub
+
+    Private Shared Function Bin(ByVal ID As Integer) As Object
+        Return Database.Sql("SELECT Bin FROM PartSN WHERE ID=" & ID)
+    End Function
+
+    <Fact>
+    Public Sub CountRecordsSerialsAtAKnownLocation()
+        Dim Count As frmCountFG = Database.Open(Of frmCountFG)(Menu.btnCount)
+        Count.chkRetainLocation.Checked = True
+        Database.Enter(Count.txtLocation, "LOF-02")
+        Database.Enter(Count.txtSN, "FG401")
+        Database.Scan("FA402")
+        Assert.Equal("F-02", Bin(401))
+        Assert.Equal("F-02", Bin(402))
+        Assert.Equal({"Error: Unable to Count Piece. Reason: Roll Not Found."}, Database.Answer(Sub() Database.Enter(Count.txtSN, "FG409")))
+        Database.Enter(Count.txtLocation, "LOM-01")
+        Assert.Equal({"Invalide Location: Invalid Location."}, Database.Answer(Sub() Database.Enter(Count.txtSN, "FG403")))
+        Database.Close(Count)
+    End Sub
+
+    <Fact>
+    Public Sub LocationUpdateMovesSerialsWithAReason()
+        Dim Update As frmLocationUpdateFG = Database.Open(Of frmLocationUpdateFG)(Menu.btnLocationUpdate)
+        Update.chkRetainLocation.Checked = True
+        Update.cmbReason.SelectedIndex = 0
+        Database.Enter(Update.txtLocation, "LOF-02")
+        Database.Enter(Update.txtSN, "FG401")
+        Database.Scan("FA402")
+        Assert.Equal("F-02", Bin(401))
+        Assert.Equal("F-02", Bin(402))
+        Assert.Equal(2L, Database.Sql("SELECT COUNT(*) FROM ScanDataLog WHERE PartType='FG' AND TranType='LU' AND LocNew='F-02'"))
+        Assert.Equal("Roll Not Found.", MainMod.UpdateLocationFG("409", "F-02", 1))
+        Database.Close(Update)
+    End Sub
+
+    <Fact>
+    Public Sub LookupCountsSerialsByLocation()
+        Dim Lookup As frmLookupFG = Database.Open(Of frmLookupFG)(Menu.btnLookup)
+        Database.Enter(Lookup.txtPartNumber, "SOFA1")
+        Dim Parts As DataTable = Lookup.dgParts.DataSource
+        Assert.Equal("PARTS", Parts.TableName)
+        Assert.Equal(2L, Parts.Rows(0)("Qty"))
+        Database.Close(Lookup)
+    End Sub
+
+    <Fact>
+    Public Sub TransferOutTakesSerialsForTheTransfer()
+        Dim Transfer As frmTransferFG = Database.Open(Of frmTransferFG)(Menu.btnTransferOut)
+        Assert.Empty(Database.Answer(Sub() Database.Enter(Transfer.txtTransferID, "TR600")))
+        Database.Enter(Transfer.txtSN, "FG401")
+        Assert.Equal(1.0, CType(Transfer.dgParts.DataSource, DataTable).Rows(0)(1))
+        Assert.Equal("Transfer Complete", Database.Answer(Sub() Database.Scan("FA402"))(0).Split(":"c)(0))
+        Assert.Equal(2.0, Database.Sql("SELECT QtyShort FROM PartQty WHERE PartID=30"))
+        Assert.Equal({"Part Not Found on Load: This Part was not found on this Transfer."}, Database.Answer(Sub() Database.Enter(Transfer.txtSN, "FG403")))
+        Database.Answer(Sub() Database.Enter(Transfer.txtSN, "FG401"), DialogResult.Yes)
+        Assert.Equal(1.0, Database.Sql("SELECT QtyShort FROM PartQty WHERE PartID=30"))
+        Database.Close(Transfer)
+    End Sub
+
+    <Fact>
+    Public Sub LoadSheetAndBackOrderRules()
+        Dim Lines As DataTable = MainMod.GetLoadSheetDS("700").Tables(0)
+        Assert.Equal("PICKLIST", Lines.TableName)
+        Assert.Equal(2.0, Lines.Rows(0)(2))
+        Assert.Equal("", MainMod.ChangeBOQty(30, 7, 1))
+        Assert.Equal(1.0, MainMod.GetLoadSheetDS("700").Tables(0).Rows(0)(2))
+        Assert.Equal("Back Order Qty cannot be below 0.", MainMod.ChangeBOQty(30, 7, -1))
+        Assert.Equal("Load Item Not Found.", MainMod.ChangeBOQty(31, 7, 1))
+    End Sub
+End Class
