@@ -79,6 +79,22 @@ Public Class Database
     End Function
 
     ''' <summary>
+    ''' Empties the tables, puts in the user jsmith at location 1 and the test's rows, and logs in.
+    ''' </summary>
+    Public Shared Sub Reset(ByVal Rows As String)
+        Dim Tables() As String = {"Users", "Part", "PartCategory", "PartSN", "PartSNMasterTicket", "LoadItems", "LinesUpholstery", "AdjustmentReason", "BinLocation", "PartQty", "Transfers", "TransferItems", "ScanDataLog"}
+        Sql(String.Join("", Tables.Select(Function(T) "DELETE FROM " & T & ";")) & "INSERT INTO Users (UserID,LocationID) VALUES ('jsmith',1);" & Rows)
+        MainMod.UserLogin("jsmith")
+    End Sub
+
+    ''' <summary>
+    ''' The bin location of a roll or serial.
+    ''' </summary>
+    Public Shared Function Bin(ByVal ID As Integer) As Object
+        Return Sql("SELECT Bin FROM PartSN WHERE ID=" & ID)
+    End Function
+
+    ''' <summary>
     ''' Types the text into a box and presses Enter, as a user or a keyboard-wedge scanner does.
     ''' </summary>
     Public Shared Sub Enter(ByVal Box As TextBox, ByVal Text As String)

@@ -6,18 +6,11 @@ Public Class FabricTests
     Private ReadOnly Menu As New frmMenu_Fabric
 
     Public Sub New(ByVal Db As Database)
-        Database.Sql("DELETE FROM Users; DELETE FROM PartSN; DELETE FROM Part; DELETE FROM BinLocation;" & _
-            "INSERT INTO Users (UserID,LocationID) VALUES ('jsmith',1);" & _
-            "INSERT INTO Part (ID,Name,Description,Description2) VALUES (10,'FAB100','Blue Denim','Denim 60in');" & _
+        Database.Reset("INSERT INTO Part (ID,Name,Description,Description2) VALUES (10,'FAB100','Blue Denim','Denim 60in');" & _
             "INSERT INTO PartSN (ID,PartID,LocationID,ALU,Qty,ScannedDate) VALUES (101,10,1,'ALU101',50,GETDATE()),(102,10,1,'ALU102',40,GETDATE()),(109,10,2,'ALU109',40,GETDATE());" & _
             "INSERT INTO BinLocation (LocationID,Code,BinType) VALUES (1,'R-01','Fabric'),(1,'R-02','Fabric'),(1,'M-01','MT');")
-        MainMod.UserLogin("jsmith")
         Menu.Show()
     End Sub
-
-    Private Shared Function Bin(ByVal ID As Integer) As Object
-        Return Database.Sql("SELECT Bin FROM PartSN WHERE ID=" & ID)
-    End Function
 
     <Fact>
     Public Sub CheckOutGivesRollsToASchedule()
@@ -28,7 +21,7 @@ Public Class FabricTests
         Database.Enter(CheckOut.txtSN, "FR101")
         Database.Scan("FR102")
         Assert.Equal("S500", Database.Sql("SELECT ScheduleID FROM PartSN WHERE ID=102"))
-        Assert.Equal("R-01", Bin(101))
+        Assert.Equal("R-01", Database.Bin(101))
         Assert.Equal({"Error: Unable to Check Out Fabric. Reason: Roll Already Checked Out."}, Database.Answer(Sub() Database.Enter(CheckOut.txtSN, "FR101")))
         Assert.Equal({"Error: Unable to Check Out Fabric. Reason: Roll Not Found."}, Database.Answer(Sub() Database.Enter(CheckOut.txtSN, "FR109")))
         Database.Enter(CheckOut.txtLocation, "LOM-01")
@@ -55,8 +48,8 @@ Public Class FabricTests
         Database.Enter(SetLocation.txtLocation, "LOR-02")
         Database.Scan("FR102")
         Database.Scan("LOR-01")
-        Assert.Equal("R-02", Bin(101))
-        Assert.Equal("R-01", Bin(102))
+        Assert.Equal("R-02", Database.Bin(101))
+        Assert.Equal("R-01", Database.Bin(102))
         Database.Close(SetLocation)
     End Sub
 
@@ -66,8 +59,8 @@ Public Class FabricTests
         Assert.Empty(Database.Answer(Sub() Database.Enter(Count.txtPartNumber, "LOR-02")))
         Database.Enter(Count.txtPartNumber, "FR101")
         Database.Scan("FR102")
-        Assert.Equal("R-02", Bin(101))
-        Assert.Equal("R-02", Bin(102))
+        Assert.Equal("R-02", Database.Bin(101))
+        Assert.Equal("R-02", Database.Bin(102))
         Assert.Equal(2L, Database.Sql("SELECT COUNT(*) FROM PartSN WHERE CountedDate IS NOT NULL"))
         Assert.Equal({"Error: Unable to Count Part. Reason: Roll Not Found."}, Database.Answer(Sub() Database.Enter(Count.txtPartNumber, "FR109")))
         Database.Close(Count)

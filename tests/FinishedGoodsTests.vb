@@ -6,23 +6,15 @@ Public Class FinishedGoodsTests
     Private ReadOnly Menu As New frmMenu_FinishedGoods
 
     Public Sub New(ByVal Db As Database)
-        Database.Sql("DELETE FROM Users; DELETE FROM PartSN; DELETE FROM Part; DELETE FROM BinLocation; DELETE FROM AdjustmentReason; DELETE FROM LoadItems;" & _
-            "DELETE FROM Transfers; DELETE FROM TransferItems; DELETE FROM ScanDataLog; DELETE FROM PartQty;" & _
-            "INSERT INTO Users (UserID,LocationID) VALUES ('jsmith',1);" & _
-            "INSERT INTO Part (ID,Name,Description) VALUES (30,'SOFA1','Sofa'),(31,'CHAIR1','Chair');" & _
+        Database.Reset("INSERT INTO Part (ID,Name,Description) VALUES (30,'SOFA1','Sofa'),(31,'CHAIR1','Chair');" & _
             "INSERT INTO PartSN (ID,PartID,LocationID,ALU,Qty,Bin,ScannedDate) VALUES (401,30,1,'FA401',1,'F-01',GETDATE()),(402,30,1,'FA402',1,'F-01',GETDATE()),(403,31,1,'FA403',1,'F-01',GETDATE()),(409,30,2,'FA409',1,'F-01',GETDATE());" & _
             "INSERT INTO BinLocation (LocationID,Code,BinType) VALUES (1,'F-01','FG'),(1,'F-02','FG'),(1,'M-01','MT');" & _
             "INSERT INTO AdjustmentReason (ID,Name) VALUES (1,'Moved');" & _
             "INSERT INTO Transfers (ID,LocationFromID,LocationToID) VALUES (600,1,2);" & _
             "INSERT INTO TransferItems (ID,TransferID,Row,PartID,TransferQty,ShippedQty) VALUES (6,600,1,30,2,0);" & _
             "INSERT INTO LoadItems (ID,LoadID,Stop,LO,PartID,Qty,ShipQty,BOQty) VALUES (7,700,1,1,30,3,1,0);")
-        MainMod.UserLogin("jsmith")
         Menu.Show()
     End Sub
-
-    Private Shared Function Bin(ByVal ID As Integer) As Object
-        Return Database.Sql("SELECT Bin FROM PartSN WHERE ID=" & ID)
-    End Function
 
     <Fact>
     Public Sub CountRecordsSerialsAtAKnownLocation()
@@ -31,8 +23,8 @@ Public Class FinishedGoodsTests
         Database.Enter(Count.txtLocation, "LOF-02")
         Database.Enter(Count.txtSN, "FG401")
         Database.Scan("FA402")
-        Assert.Equal("F-02", Bin(401))
-        Assert.Equal("F-02", Bin(402))
+        Assert.Equal("F-02", Database.Bin(401))
+        Assert.Equal("F-02", Database.Bin(402))
         Assert.Equal({"Error: Unable to Count Piece. Reason: Roll Not Found."}, Database.Answer(Sub() Database.Enter(Count.txtSN, "FG409")))
         Database.Enter(Count.txtLocation, "LOM-01")
         Assert.Equal({"Invalide Location: Invalid Location."}, Database.Answer(Sub() Database.Enter(Count.txtSN, "FG403")))
@@ -47,8 +39,8 @@ Public Class FinishedGoodsTests
         Database.Enter(Update.txtLocation, "LOF-02")
         Database.Enter(Update.txtSN, "FG401")
         Database.Scan("FA402")
-        Assert.Equal("F-02", Bin(401))
-        Assert.Equal("F-02", Bin(402))
+        Assert.Equal("F-02", Database.Bin(401))
+        Assert.Equal("F-02", Database.Bin(402))
         Assert.Equal(2L, Database.Sql("SELECT COUNT(*) FROM ScanDataLog WHERE PartType='FG' AND TranType='LU' AND LocNew='F-02'"))
         Assert.Equal("Roll Not Found.", MainMod.UpdateLocationFG("409", "F-02", 1))
         Database.Close(Update)

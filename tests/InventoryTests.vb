@@ -4,12 +4,9 @@
 <Collection("Database")>
 Public Class InventoryTests
     Public Sub New(ByVal Db As Database)
-        Database.Sql("DELETE FROM Users; DELETE FROM PartSN; DELETE FROM Part; DELETE FROM LoadItems;" & _
-            "INSERT INTO Users (UserID,LocationID) VALUES ('jsmith',1);" & _
-            "INSERT INTO Part (ID,Name,Description,Description2) VALUES (10,'FAB100','Blue Denim','Denim 60in');" & _
+        Database.Reset("INSERT INTO Part (ID,Name,Description,Description2) VALUES (10,'FAB100','Blue Denim','Denim 60in');" & _
             "INSERT INTO PartSN (ID,PartID,LocationID,ALU,Qty,ScannedDate,Shipped,Deleted) VALUES (101,10,1,'ALU101',50,GETDATE(),0,0),(102,10,1,'ALU102',40,GETDATE(),0,0)," & _
             "(103,10,1,'ALU103',30,NULL,0,0),(104,10,1,'ALU104',30,GETDATE(),1,0),(105,10,1,'ALU105',30,GETDATE(),0,1),(109,10,2,'ALU109',30,GETDATE(),0,0);")
-        MainMod.UserLogin("jsmith")
     End Sub
 
     <Fact>
@@ -38,13 +35,13 @@ Public Class InventoryTests
         Assert.Empty(Database.Answer(Sub() Database.Enter(Count.txtPartNumber, "LOA-01")))
         Database.Enter(Count.txtPartNumber, "SN101")
         Database.Enter(Count.txtPartNumber, "ALU102")
-        Assert.Equal("A-01", Database.Sql("SELECT Bin FROM PartSN WHERE ID=101"))
-        Assert.Equal("A-01", Database.Sql("SELECT Bin FROM PartSN WHERE ID=102"))
+        Assert.Equal("A-01", Database.Bin(101))
+        Assert.Equal("A-01", Database.Bin(102))
         Assert.Equal("A-01", Database.Sql("SELECT Bin FROM Part WHERE ID=10"))
         Count.chkUpdateItem.Checked = False
         Database.Enter(Count.txtPartNumber, "LOB-02")
         Database.Enter(Count.txtPartNumber, "SN101")
-        Assert.Equal("B-02", Database.Sql("SELECT Bin FROM PartSN WHERE ID=101"))
+        Assert.Equal("B-02", Database.Bin(101))
         Assert.Equal("A-01", Database.Sql("SELECT Bin FROM Part WHERE ID=10"))
         Count.Dispose()
     End Sub

@@ -6,10 +6,7 @@ Public Class MasterTicketTests
     Private ReadOnly Menu As New frmMenu_MasterTickets
 
     Public Sub New(ByVal Db As Database)
-        Database.Sql("DELETE FROM Users; DELETE FROM Part; DELETE FROM PartCategory; DELETE FROM PartSNMasterTicket; DELETE FROM LinesUpholstery; DELETE FROM AdjustmentReason;" & _
-            "DELETE FROM BinLocation; DELETE FROM Transfers; DELETE FROM TransferItems; DELETE FROM ScanDataLog; DELETE FROM PartQty;" & _
-            "INSERT INTO Users (UserID,LocationID) VALUES ('jsmith',1);" & _
-            "INSERT INTO PartCategory (ID,Name,Fabric) VALUES (1,'Fabric',1),(2,'Frames',0);" & _
+        Database.Reset("INSERT INTO PartCategory (ID,Name,Fabric) VALUES (1,'Fabric',1),(2,'Frames',0);" & _
             "INSERT INTO Part (ID,Name,Description,CategoryID) VALUES (20,'MTP1','Cushion Cover',1),(21,'MTP2','Frame',2),(22,'MTP3','Spring',2);" & _
             "INSERT INTO PartSNMasterTicket (ID,PartID,LocationID,ALU,Qty,Location,Deleted) VALUES (201,20,1,'KA201',10,'M-01',0),(202,20,1,'KA202',8,'M-01',0),(203,21,1,'KA203',5,'M-02',1),(204,22,1,'KA204',5,'M-02',0),(205,21,1,'KA205',5,'M-02',0);" & _
             "INSERT INTO LinesUpholstery (ID,LocationID,Name) VALUES (1,1,'Line A'),(2,1,'Line B'),(3,2,'Other Plant');" & _
@@ -17,7 +14,6 @@ Public Class MasterTicketTests
             "INSERT INTO BinLocation (LocationID,Code,BinType) VALUES (1,'M-01','MT'),(1,'M-02','MT'),(1,'F-01','FG');" & _
             "INSERT INTO Transfers (ID,LocationFromID,LocationToID) VALUES (300,1,2);" & _
             "INSERT INTO TransferItems (ID,TransferID,Row,PartID,TransferQty,ShippedQty) VALUES (1,300,1,20,12,0),(2,300,2,21,5,5);")
-        MainMod.UserLogin("jsmith")
         Menu.Show()
     End Sub
 

@@ -4,13 +4,10 @@
 <Collection("Database")>
 Public Class ShipmentTests
     Public Sub New(ByVal Db As Database)
-        Database.Sql("DELETE FROM Users; DELETE FROM PartSN; DELETE FROM Part; DELETE FROM LoadItems;" & _
-            "INSERT INTO Users (UserID,LocationID) VALUES ('jsmith',1);" & _
-            "INSERT INTO Part (ID,Name,Description,Description2) VALUES (10,'FAB100','Blue Denim','Denim 60in'),(11,'FAB200','Red Canvas','Canvas 60in'),(12,'FAB201','Red Canvas Roll','Canvas 60in');" & _
+        Database.Reset("INSERT INTO Part (ID,Name,Description,Description2) VALUES (10,'FAB100','Blue Denim','Denim 60in'),(11,'FAB200','Red Canvas','Canvas 60in'),(12,'FAB201','Red Canvas Roll','Canvas 60in');" & _
             "INSERT INTO LoadItems (ID,LoadID,PartID,Qty) VALUES (1,500,10,80),(2,500,11,30),(3,600,10,10),(4,700,10,10);" & _
             "INSERT INTO PartSN (ID,PartID,LocationID,ALU,Qty,ScannedDate,ShipmentID) VALUES (101,10,1,'ALU101',50,GETDATE(),NULL),(102,10,1,'ALU102',40,GETDATE(),NULL)," & _
             "(106,12,1,'ALU106',30,GETDATE(),NULL),(107,10,1,'ALU107',10,GETDATE(),3),(108,10,1,'ALU108',10,GETDATE(),4);")
-        MainMod.UserLogin("jsmith")
     End Sub
 
     Private Shared Function ScanQty(ByVal Load As frmShipmentLoad, ByVal Row As Integer) As Double
