@@ -245,14 +245,14 @@ Module MainMod
     ''' <summary>
     ''' The items of a transfer that leaves (Side LocationFromID) or comes to (LocationToID) the
     ''' user's location, as table TRANSFER: the quantity to transfer, the quantity still needed
-    ''' (less what is shipped and what the scans there have taken), part number, description,
+    ''' (less what is shipped and the pending scans there: out -1, in +1 each), part number, description,
     ''' shipped quantity, TransferItems.ID and PartID.
     ''' </summary>
     Private Function GetTransferDS(ByVal TransferID As String, ByVal Side As String) As DataSet
         Return GetDS("SELECT TransferItems.TransferQty,TransferItems.TransferQty-ISNULL(TransferItems.ShippedQty,0)-ISNULL(Scans.ScanQty,0) AS QtyNeeded,Part.Name AS PartName,Part.Description AS PartDescription," & _
             "ISNULL(TransferItems.ShippedQty,0) AS ShippedQty,TransferItems.ID AS TransferItemsID,TransferItems.PartID" & _
             " FROM Transfers INNER JOIN TransferItems ON Transfers.ID=TransferItems.TransferID LEFT JOIN Part ON TransferItems.PartID=Part.ID" & _
-            " LEFT JOIN (SELECT LocationID,TranID,SUM(Qty*-1) AS ScanQty FROM ScanDataLog WHERE TranType='TX' AND TxfrLoaded=0 GROUP BY LocationID,TranID) Scans ON TransferItems.ID=Scans.TranID AND Transfers." & Side & "=Scans.LocationID" & _
+            " LEFT JOIN (SELECT LocationID,TranID,SUM(Qty*" & If(Side = "LocationToID", "1", "-1") & ") AS ScanQty FROM ScanDataLog WHERE TranType='TX' AND TxfrLoaded=0 GROUP BY LocationID,TranID) Scans ON TransferItems.ID=Scans.TranID AND Transfers." & Side & "=Scans.LocationID" & _
             " WHERE CAST(Transfers.ID AS VARCHAR)=@TransferID AND Transfers." & Side & "=@LocationID ORDER BY TransferItems.Row", "TRANSFER", Param("@TransferID", SqlDbType.VarChar, TransferID))
     End Function
 #End Region

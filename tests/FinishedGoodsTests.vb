@@ -10,8 +10,8 @@ Public Class FinishedGoodsTests
             "INSERT INTO PartSN (ID,PartID,LocationID,ALU,Qty,Bin,ScannedDate) VALUES (401,30,1,'FA401',1,'F-01',GETDATE()),(402,30,1,'FA402',1,'F-01',GETDATE()),(403,31,1,'FA403',1,'F-01',GETDATE()),(409,30,2,'FA409',1,'F-01',GETDATE());" & _
             "INSERT INTO BinLocation (LocationID,Code,BinType) VALUES (1,'F-01','FG'),(1,'F-02','FG'),(1,'M-01','MT');" & _
             "INSERT INTO AdjustmentReason (ID,Name) VALUES (1,'Moved');" & _
-            "INSERT INTO Transfers (ID,LocationFromID,LocationToID) VALUES (600,1,2);" & _
-            "INSERT INTO TransferItems (ID,TransferID,Row,PartID,TransferQty,ShippedQty) VALUES (6,600,1,30,2,0);" & _
+            "INSERT INTO Transfers (ID,LocationFromID,LocationToID) VALUES (600,1,2),(601,2,1);" & _
+            "INSERT INTO TransferItems (ID,TransferID,Row,PartID,TransferQty,ShippedQty) VALUES (6,600,1,30,2,0),(8,601,1,30,2,0);" & _
             "INSERT INTO LoadItems (ID,LoadID,Stop,LO,PartID,Qty,ShipQty,BOQty) VALUES (7,700,1,1,30,3,1,0);")
         Menu.Show()
     End Sub
@@ -79,5 +79,49 @@ Public Class FinishedGoodsTests
         Assert.Equal(1.0, MainMod.GetLoadSheetDS("700").Tables(0).Rows(0)(2))
         Assert.Equal("Back Order Qty cannot be below 0.", MainMod.ChangeBOQty(30, 7, -1))
         Assert.Equal("Load Item Not Found.", MainMod.ChangeBOQty(31, 7, 1))
+    End Sub
+    <Fact>
+    Public Sub TransferInReceivesSerialsForTheTransfer()
+        Dim Transfer As frmTransferFGIn = Database.Open(Of frmTransferFGIn)(Menu.btnTransferIn)
+        Assert.Equal({"Transfer Not Found: Transfer not found. Please try again."}, Database.Answer(Sub() Database.Enter(Transfer.txtTransferID, "TR600")))
+        Database.Enter(Transfer.txtTransferID, "TR601")
+        Database.Enter(Transfer.txtSN, "FG401")
+        Assert.Equal(1.0, CType(Transfer.dgParts.DataSource, DataTable).Rows(0)(1))
+        Assert.Equal({"Transfer Complete: This Transfer is complete."}, Database.Answer(Sub() Database.Scan("FA402")))
+        Assert.Equal(-2.0, Database.Sql("SELECT QtyShort FROM PartQty WHERE PartID=30"))
+        Assert.Equal({"Part Not Found on Load: This Part was not found on this Transfer."}, Database.Answer(Sub() Database.Enter(Transfer.txtSN, "FG403")))
+        Assert.Equal({"Invalid SN: Invalid SN Entered."}, Database.Answer(Sub() Database.Enter(Transfer.txtSN, "FG499")))
+        Database.Answer(Sub() Database.Enter(Transfer.txtSN, "FG402"), DialogResult.Yes)
+        Assert.Equal(1.0, CType(Transfer.dgParts.DataSource, DataTable).Rows(0)(1))
+        Database.Sql("UPDATE PartSN SET Deleted=1 WHERE ID=402")
+        Assert.Equal({"SN Problem: This Serial Number was deleted, do you want to use it anyway?"}, Database.Answer(Sub() Database.Enter(Transfer.txtSN, "FG402"), DialogResult.No))
+        Database.Close(Transfer)
+    End Sub
+
+    <Fact>
+    Public Sub ShipmentLoadTransferLoadsSerialsAndChangesBackOrders()
+        Dim Load As frmShipmentLoadTxfr = Database.Open(Of frmShipmentLoadTxfr)(Menu.btnShipmentLoadTxfr)
+        Database.Enter(Load.txtLoadID, "SL700")
+        Database.Enter(Load.txtTransferID, "TR600")
+        Database.Enter(Load.txtSN, "FG401")
+        Assert.Equal({"Load Complete: This load is complete."}, Database.Answer(Sub() Database.Scan("FA402")))
+        Assert.Equal(3.0, Database.Sql("SELECT ShipQty FROM LoadItems WHERE ID=7"))
+        Assert.Equal(7L, Database.Sql("SELECT ShipmentID FROM PartSN WHERE ID=402"))
+        Assert.Equal(0.0, MainMod.GetTransferDSOut("600").Tables(0).Rows(0)(1))
+        Assert.Equal({"Part Not Found on Load: This Part was not found on this load."}, Database.Answer(Sub() Database.Enter(Load.txtSN, "FG403")))
+        Database.Answer(Sub() Database.Enter(Load.txtSN, "FG402"), DialogResult.Yes)
+        Assert.Equal(2.0, Database.Sql("SELECT ShipQty FROM LoadItems WHERE ID=7"))
+        ' Mono's DataGrid fails on leaving its edit box once its data source is cleared, so the
+        ' focus goes back to the serial box before each double-click, as after a scan.
+        Dim BackOrder As Func(Of DialogResult, List(Of String)) = Function(Choice)
+                                                                      Load.txtSN.Focus()
+                                                                      Return Database.Answer(Sub() GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Load.dgParts, New Object() {EventArgs.Empty}), Choice)
+                                                                  End Function
+        BackOrder(DialogResult.Yes)
+        Assert.Equal(1.0, Database.Sql("SELECT BOQty FROM LoadItems WHERE ID=7"))
+        BackOrder(DialogResult.No)
+        Assert.Equal("Cannot Change BO Qty: Cannot change Back Order Qty to negative.", BackOrder(DialogResult.No)(1))
+        Assert.Equal(0.0, Database.Sql("SELECT BOQty FROM LoadItems WHERE ID=7"))
+        Database.Close(Load)
     End Sub
 End Class
