@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports CoreLab.Oracle
 
 ''' <summary>
 ''' The data functions that the screens call. Functions that change data return "" on success,
@@ -434,6 +435,119 @@ Module MainMod
         Return GetDS("SELECT ISNULL(PartSN.Bin,'') AS Location,COUNT(*) AS Qty,Part.Name AS Part FROM PartSN INNER JOIN Part ON PartSN.PartID=Part.ID" & _
             " WHERE Part.Name=@PartNumber AND PartSN.LocationID=@LocationID AND ISNULL(PartSN.Deleted,0)=0 AND ISNULL(PartSN.Shipped,0)=0" & _
             " GROUP BY PartSN.Bin,Part.Name ORDER BY PartSN.Bin", "PARTS", Param("@PartNumber", SqlDbType.VarChar, PartNumber))
+    End Function
+#End Region
+
+#Region "Kits"
+    ''' <summary>
+    ''' Runs a statement on the kit tables through the Oracle client: "" when it changed a row,
+    ''' NotFound when it changed none, else the error.
+    ''' </summary>
+    Private Function KitSQL(ByVal SQL As String, ByVal NotFound As String, ByVal ParamArray Params() As SqlParameter) As String
+        Dim cn As New OracleConnection
+        Dim cm As New OracleCommand
+        Try
+            cn.ConnectionString = frmMainMenu.ConnectionString
+            cn.Open()
+            cm.CommandType = CommandType.Text
+            cm.Connection = cn
+            cm.CommandText = SQL
+            cm.Parameters.AddRange(Params)
+            cm.Parameters.Add(Param("@EDITED_BY", SqlDbType.VarChar, frmMainMenu.CurrentUser))
+            If cm.ExecuteNonQuery() = 0 Then Return NotFound
+            Return ""
+        Catch ex As OracleException
+            Return ex.Message
+        Finally
+            cn.Commit()
+            cn.Close()
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' KIT or CARTON for a kit item's number, "" when there is none.
+    ''' </summary>
+    Private Function KitType(ByVal Number As String) As String
+        Dim cn As New OracleConnection
+        Dim cm As New OracleCommand
+        Try
+            cn.ConnectionString = frmMainMenu.ConnectionString
+            cn.Open()
+            cm.CommandType = CommandType.Text
+            cm.Connection = cn
+            cm.CommandText = "SELECT KIT_TYPE FROM KIT_ITEMS WHERE ITEM_NO=@ITEM_NO"
+            cm.Parameters.Add(Param("@ITEM_NO", SqlDbType.VarChar, Number))
+            Return UCase(CStr(If(cm.ExecuteScalar(), "")))
+        Catch ex As OracleException
+            Return ""
+        Finally
+            cn.Commit()
+            cn.Close()
+        End Try
+    End Function
+
+    Public Function ValidKitNumber(ByVal Number As String) As Boolean
+        Return KitType(Number) = "KIT"
+    End Function
+
+    Public Function ValidCartonNumber(ByVal Number As String) As Boolean
+        Return KitType(Number) = "CARTON"
+    End Function
+
+    Public Function ValidPalletNumber(ByVal Number As String) As Boolean
+        Return Mid(Number, frmMainMenu.KIT_PALLET_POS, 1) = frmMainMenu.KIT_PALLET_CHAR
+    End Function
+
+    ''' <summary>
+    ''' Puts the kit items that Where picks (@ITEM_NO is Number, @KIT_TYPE is KitType) at a location
+    ''' with a status, and on a pallet unless Pallet is Nothing.
+    ''' </summary>
+    Private Function KitMove(ByVal Where As String, ByVal NotFound As String, ByVal Number As String, ByVal KitType As String, ByVal LocID As String, ByVal StatusID As String, ByVal Pallet As String) As String
+        Return KitSQL("UPDATE KIT_ITEMS SET LOC_ID=@LOC_ID,STATUS_ID=@STATUS_ID," & If(Pallet Is Nothing, "", "PALLET_NO=@PALLET_NO,") & "EDITED_BY=@EDITED_BY,EDITED_DATE=GETDATE() WHERE " & Where, NotFound, _
+            Param("@ITEM_NO", SqlDbType.VarChar, Number), Param("@KIT_TYPE", SqlDbType.VarChar, KitType), Param("@LOC_ID", SqlDbType.VarChar, LocID), _
+            Param("@STATUS_ID", SqlDbType.VarChar, StatusID), Param("@PALLET_NO", SqlDbType.VarChar, If(Pallet, "")))
+    End Function
+
+    Public Function CheckInBCKit(ByVal KitNo As String, ByVal LocID As String, ByVal StatusID As String) As String
+        Return KitMove("ITEM_NO=@ITEM_NO AND KIT_TYPE=@KIT_TYPE", "Kit Not Found.", KitNo, "KIT", LocID, StatusID, Nothing)
+    End Function
+
+    Public Function CheckInBCCarton(ByVal CartonNo As String, ByVal LocID As String, ByVal StatusID As String) As String
+        Return KitMove("ITEM_NO=@ITEM_NO AND KIT_TYPE=@KIT_TYPE", "Carton Not Found.", CartonNo, "CARTON", LocID, StatusID, Nothing)
+    End Function
+
+    ''' <summary>
+    ''' Moves every carton and kit on the pallet.
+    ''' </summary>
+    Public Function CheckInBCPallet(ByVal PalletNo As String, ByVal LocID As String, ByVal StatusID As String) As String
+        Return KitMove("PALLET_NO=@ITEM_NO", "Pallet Not Found.", PalletNo, "", LocID, StatusID, Nothing)
+    End Function
+
+    Public Function CheckOutBCKit(ByVal PalletNo As String, ByVal KitNo As String, ByVal LocID As String, ByVal StatusID As String) As String
+        Return KitMove("ITEM_NO=@ITEM_NO AND KIT_TYPE=@KIT_TYPE", "Kit Not Found.", KitNo, "KIT", LocID, StatusID, PalletNo)
+    End Function
+
+    Public Function CheckOutBCCarton(ByVal PalletNo As String, ByVal CartonNo As String, ByVal LocID As String, ByVal StatusID As String) As String
+        Return KitMove("ITEM_NO=@ITEM_NO AND KIT_TYPE=@KIT_TYPE", "Carton Not Found.", CartonNo, "CARTON", LocID, StatusID, PalletNo)
+    End Function
+
+    Public Function PalletLoad(ByVal PalletNo As String, ByVal CartonNo As String) As String
+        Return KitSQL("UPDATE KIT_ITEMS SET PALLET_NO=@PALLET_NO,EDITED_BY=@EDITED_BY,EDITED_DATE=GETDATE() WHERE ITEM_NO=@ITEM_NO AND KIT_TYPE=@KIT_TYPE", "Carton Not Found.", _
+            Param("@PALLET_NO", SqlDbType.VarChar, PalletNo), Param("@ITEM_NO", SqlDbType.VarChar, CartonNo), Param("@KIT_TYPE", SqlDbType.VarChar, "CARTON"))
+    End Function
+
+    ''' <summary>
+    ''' Records the kit or carton as counted at the location on the count date; a recount moves it.
+    ''' </summary>
+    Public Function CountKitCarton(ByVal CountDate As Date, ByVal LocID As String, ByVal Number As String) As String
+        Return KitSQL("UPDATE KIT_COUNTS SET LOC_ID=@LOC_ID,COUNTED_BY=@EDITED_BY,COUNTED_DATE=GETDATE() WHERE COUNT_DATE=@COUNT_DATE AND ITEM_NO=@ITEM_NO;" & _
+            " IF @@ROWCOUNT=0 INSERT INTO KIT_COUNTS (COUNT_DATE,LOC_ID,ITEM_NO,COUNTED_BY,COUNTED_DATE) VALUES (@COUNT_DATE,@LOC_ID,@ITEM_NO,@EDITED_BY,GETDATE())", "", _
+            Param("@COUNT_DATE", SqlDbType.DateTime, CountDate.Date), Param("@LOC_ID", SqlDbType.VarChar, LocID), Param("@ITEM_NO", SqlDbType.VarChar, Number))
+    End Function
+
+    Public Function CountKitCartonRemove(ByVal CountDate As Date, ByVal Number As String) As String
+        Return KitSQL("DELETE FROM KIT_COUNTS WHERE COUNT_DATE=@COUNT_DATE AND ITEM_NO=@ITEM_NO", "Count Not Found.", _
+            Param("@COUNT_DATE", SqlDbType.DateTime, CountDate.Date), Param("@ITEM_NO", SqlDbType.VarChar, Number))
     End Function
 #End Region
 

@@ -19,6 +19,15 @@ Public Class frmMainMenu
     Public Shared FABRIC_SN_HEADER As String = "FR"
     Public Shared FG_HEADER As String = "FG"
     Public Shared SHIPLOAD_HEADER As String = "SL"
+    Public Shared KIT_LOCATION_HEADER As String = "KLO"
+    Public Shared KIT_STATUS_HEADER As String = "KST"
+    Public Shared KIT_STATUS_AT_TABLE As String = "AT"
+    ''' <summary>
+    ''' A pallet number has KIT_PALLET_CHAR at KIT_PALLET_POS (1-based), as the "P" of the pallets
+    ''' that kit check-out makes.
+    ''' </summary>
+    Public Shared KIT_PALLET_POS As Integer = 1
+    Public Shared KIT_PALLET_CHAR As String = "P"
 
     Public Shared CHECKIN_TYPE As String = "I"
     Public Shared CHECKOUT_TYPE As String = "O"

@@ -82,7 +82,7 @@ Public Class Database
     ''' Empties the tables, puts in the user jsmith at location 1 and the test's rows, and logs in.
     ''' </summary>
     Public Shared Sub Reset(ByVal Rows As String)
-        Dim Tables() As String = {"Users", "Part", "PartCategory", "PartSN", "PartSNMasterTicket", "LoadItems", "LinesUpholstery", "AdjustmentReason", "BinLocation", "PartQty", "Transfers", "TransferItems", "ScanDataLog"}
+        Dim Tables() As String = {"Users", "Part", "PartCategory", "PartSN", "PartSNMasterTicket", "LoadItems", "LinesUpholstery", "AdjustmentReason", "BinLocation", "PartQty", "Transfers", "TransferItems", "ScanDataLog", "LOCS", "STATUS", "KIT_ITEMS", "KIT_COUNTS"}
         Sql(String.Join("", Tables.Select(Function(T) "DELETE FROM " & T & ";")) & "INSERT INTO Users (UserID,LocationID) VALUES ('jsmith',1);" & Rows)
         MainMod.UserLogin("jsmith")
     End Sub
