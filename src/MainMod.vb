@@ -551,4 +551,31 @@ Module MainMod
     End Function
 #End Region
 
+#Region "Check In and Out"
+    ''' <summary>
+    ''' Checks a serial in at a finished goods location: it is in stock (scanned) there.
+    ''' </summary>
+    Public Function CheckInBC(ByVal SN As String, ByVal Location As String) As String
+        Return UpdateRoll(SN, "Bin=@Location,ScannedDate=GETDATE()", Function(Roll) "", Param("@Location", SqlDbType.VarChar, Location))
+    End Function
+
+    ''' <summary>
+    ''' Checks a serial out at a location to a production line, as a roll is to a schedule.
+    ''' </summary>
+    Public Function CheckOutBC(ByVal SN As String, ByVal Location As String, ByVal Line As String) As String
+        Return CheckOutFabric(SN, Location, Line)
+    End Function
+
+    ''' <summary>
+    ''' Whether a trailer is known: a bin location of type "Trailer" at the user's location.
+    ''' </summary>
+    Public Function ValidateTrailer(ByVal Trailer As String) As Boolean
+        Return ValidLocation(Trailer, "Trailer")
+    End Function
+
+    Public Function ValidateLocation(ByVal Location As String) As Boolean
+        Return ValidLocation(Location, "FG")
+    End Function
+#End Region
+
 End Module

@@ -83,7 +83,7 @@ Public Class frmCheckIn
     End Sub
     Private Sub CallCheckIn()
         If txtPartNumber.Text <> "" And txtLocation.Text <> "" Then
-            If ValidLocation(txtLocation.Text, "Finished Goods") Then
+            If ValidLocation(txtLocation.Text, "FG") Then
                 Dim ReturnVal As String
 
                 ReturnVal = CheckInBC(txtPartNumber.Text, txtLocation.Text)

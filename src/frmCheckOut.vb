@@ -60,18 +60,17 @@ Public Class frmCheckOut
         ' The scanner stays off while a read is handled and is turned back on after every branch.
         Barcode1.EnableScanner = False
 
-        ' Scans of 3 characters or fewer are rejected, since a header scan needs its 3-character
-        ' prefix plus data. A 7-character location scan leaves the last 4 characters as the
-        ' location.
+        ' Scans of 3 characters or fewer are rejected, since a header scan needs its prefix plus
+        ' data. A 7-character location scan leaves the last 5 characters as the location.
         If Len(BC) > 3 Then
-            If Strings.Left(BC, 3) = frmMainMenu.LOCATION_HEADER Then
-                Me.txtLocation.Text = Strings.Right(BC, Len(BC) - 3)
+            If Strings.Left(BC, 2) = frmMainMenu.LOCATION_HEADER Then
+                Me.txtLocation.Text = Strings.Right(BC, Len(BC) - 2)
             ElseIf Strings.Left(BC, 3) = frmMainMenu.LINE_HEADER Then
                 Me.txtLine.Text = Strings.Right(BC, Len(BC) - 3)
             ElseIf BC = frmMainMenu.COMPLETE_BC Then
                 CallCheckOut()
             Else
-                If ValidPartNumber(BC) Then
+                If ValidPartNumber(BC) = 0 Then
                     Me.txtPartNumber.Text = BC
                 Else
                     MessageBox.Show("Invalid Barcode Scanned.", "Invalid BC")

@@ -52,6 +52,11 @@ Public Class frmMainMenu
     ''' The program runs on a scanner, so the screens start its reader; their Enter keys work either way.
     ''' </summary>
     Public Shared SCANNERLIVE As Boolean = True
+    ''' <summary>
+    ''' "YES": the trailer and location screens accept only known trailers and locations.
+    ''' </summary>
+    Public Shared ValidateTrailerFlag As String = "YES"
+    Public Shared ValidateLocationFlag As String = "YES"
 
     Public Sub LoadConnectionString()
         Loading = True

@@ -63,7 +63,14 @@ Public Class Database
     ''' </summary>
     Public Shared Function Open(Of T As Form)(ByVal MenuButton As Button) As T
         MenuButton.PerformClick()
-        Dim Screen As T = Application.OpenForms.OfType(Of T).Last()
+        Return Activate(Application.OpenForms.OfType(Of T).Last())
+    End Function
+
+    ''' <summary>
+    ''' Shows a screen (one that no menu opens) and activates it as the window manager would.
+    ''' </summary>
+    Public Shared Function Activate(Of T As Form)(ByVal Screen As T) As T
+        Screen.Show()
         GetType(Form).GetMethod("OnActivated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Screen, New Object() {EventArgs.Empty})
         Return Screen
     End Function
@@ -82,7 +89,8 @@ Public Class Database
     ''' Empties the tables, puts in the user jsmith at location 1 and the test's rows, and logs in.
     ''' </summary>
     Public Shared Sub Reset(ByVal Rows As String)
-        Dim Tables() As String = {"Users", "Part", "PartCategory", "PartSN", "PartSNMasterTicket", "LoadItems", "LinesUpholstery", "AdjustmentReason", "BinLocation", "PartQty", "Transfers", "TransferItems", "ScanDataLog", "LOCS", "STATUS", "KIT_ITEMS", "KIT_COUNTS"}
+        Dim Tables() As String = {"Users", "Part", "PartCategory", "PartSN", "PartSNMasterTicket", "LoadItems", "LinesUpholstery", "AdjustmentReason", "BinLocation", "PartQty", "Transfers", "TransferItems", "ScanDataLog", "LOCS", "STATUS", "KIT_ITEMS", "KIT_COUNTS", "ScannerTrailerData", "MAS_CALVEFEN.dbo.PM_WorkTicketHeader", "MAS_PLF.dbo.WO1_WorkOrderMaster", "MAS_Reports.dbo.ShipLoadOldWO", "MAS_Reports.dbo.ShipLoadManualSN",
+            "MAS_Reports.dbo.ScannerTrailerData", "MAS_JALLANIX.dbo.ScannerTrailerData", "MAS_Reports.dbo.ScannerFGLocation", "MAS_Reports.dbo.ScannerTransfers"}
         Sql(String.Join("", Tables.Select(Function(T) "DELETE FROM " & T & ";")) & "INSERT INTO Users (UserID,LocationID) VALUES ('jsmith',1);" & Rows)
         MainMod.UserLogin("jsmith")
     End Sub
