@@ -74,7 +74,7 @@ Public Class frmKitStatusCheck
             cm.CommandText = "SELECT ISNULL(LOCS.LOC_DESC,KIT_ITEMS.LOC_ID) AS LOC_DESC,ISNULL(STATUS.STATUS_DESC,KIT_ITEMS.STATUS_ID) AS STATUS_DESC,KIT_ITEMS.PALLET_NO FROM KIT_ITEMS" & _
                 " LEFT JOIN LOCS ON KIT_ITEMS.LOC_ID=LOCS.LOC_ID LEFT JOIN STATUS ON KIT_ITEMS.STATUS_ID=STATUS.STATUS_ID" & _
                 " WHERE KIT_ITEMS.ITEM_NO=@ITEM_NO OR KIT_ITEMS.PALLET_NO=@ITEM_NO ORDER BY KIT_ITEMS.EDITED_DATE DESC"
-            cm.Parameters.Add(New System.Data.SqlClient.SqlParameter("@ITEM_NO", SqlDbType.VarChar)).Value = txtPartNumber.Text.ToUpper
+            cm.Parameters.AddWithValue("@ITEM_NO", txtPartNumber.Text.ToUpper)
             dr = cm.ExecuteReader
             If dr.Read Then
                 txtLocation.Text = dr("LOC_DESC").ToString

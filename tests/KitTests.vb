@@ -59,10 +59,9 @@ Public Class KitTests
         Database.Enter(Inventory.txtPartNumber, "c200")
         Assert.Equal(2L, Database.Sql("SELECT COUNT(*) FROM KIT_COUNTS WHERE LOC_ID='WH'"))
         Inventory.MenuItem2.PerformClick()
-        Dim Remove As frmKitInventoryRemove = Application.OpenForms.OfType(Of frmKitInventoryRemove).Last()
+        Dim Remove As frmKitInventoryRemove = Database.Activate(Application.OpenForms.OfType(Of frmKitInventoryRemove).Last())
         Remove.txtKit.Text = "K101"
         Assert.Equal({"Error: Unable to Remove Carton/Kit. Reason: Count Not Found."}, Database.Answer(Sub() Remove.btnProcessKit.PerformClick()))
-        Remove.EnableScanner()
         Database.Scan("K100")
         Assert.Equal(1L, Database.Sql("SELECT COUNT(*) FROM KIT_COUNTS"))
         Assert.False(Remove.Visible)
