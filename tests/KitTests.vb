@@ -80,6 +80,7 @@ Public Class KitTests
         Load.btnAddCarton.PerformClick()
         Assert.Equal("P500", Item("C201", "PALLET_NO"))
         Assert.Equal({"Invalid BC: Invalid Barcode Scanned."}, Database.Answer(Sub() Database.Scan("K100")))
+        Assert.Equal("Carton Not Found.", MainMod.PalletLoad("P500", "C999"))
         Database.Close(Load)
         Dim Update As New frmKitStatusUpdate
         Update.Show()
