@@ -90,6 +90,11 @@ Public Class KitTests
         Database.Scan("P500")
         Assert.Equal("CO", Item("C200", "STATUS_ID"))
         Assert.Equal("FL", Item("C201", "LOC_ID"))
+        Update.cmbLocation.SelectedIndex = 2
+        Update.cmbStatus.SelectedIndex = 1
+        Update.txtPartNumber.Text = "K100"
+        Update.btnCheckIn.PerformClick()
+        Assert.Equal("WH", Item("K100", "LOC_ID"))
         Database.Close(Update)
     End Sub
 
