@@ -499,36 +499,37 @@ Module MainMod
     End Function
 
     ''' <summary>
-    ''' Puts the kit items that Where picks (@ITEM_NO is Number, @KIT_TYPE is KitType) at a location
-    ''' with a status, and on a pallet unless Pallet is Nothing.
+    ''' Puts the kit item Number of type KitType, or with KitType "" every item on pallet Number, at
+    ''' a location with a status, and on a pallet unless Pallet is Nothing.
     ''' </summary>
-    Private Function KitMove(ByVal Where As String, ByVal NotFound As String, ByVal Number As String, ByVal KitType As String, ByVal LocID As String, ByVal StatusID As String, ByVal Pallet As String) As String
-        Return KitSQL("UPDATE KIT_ITEMS SET LOC_ID=@LOC_ID,STATUS_ID=@STATUS_ID," & If(Pallet Is Nothing, "", "PALLET_NO=@PALLET_NO,") & "EDITED_BY=@EDITED_BY,EDITED_DATE=GETDATE() WHERE " & Where, NotFound, _
+    Private Function KitMove(ByVal NotFound As String, ByVal Number As String, ByVal KitType As String, ByVal LocID As String, ByVal StatusID As String, ByVal Pallet As String) As String
+        Return KitSQL("UPDATE KIT_ITEMS SET LOC_ID=@LOC_ID,STATUS_ID=@STATUS_ID," & If(Pallet Is Nothing, "", "PALLET_NO=@PALLET_NO,") & "EDITED_BY=@EDITED_BY,EDITED_DATE=GETDATE() WHERE " & _
+            If(KitType = "", "PALLET_NO=@ITEM_NO", "ITEM_NO=@ITEM_NO AND KIT_TYPE=@KIT_TYPE"), NotFound, _
             Param("@ITEM_NO", SqlDbType.VarChar, Number), Param("@KIT_TYPE", SqlDbType.VarChar, KitType), Param("@LOC_ID", SqlDbType.VarChar, LocID), _
             Param("@STATUS_ID", SqlDbType.VarChar, StatusID), Param("@PALLET_NO", SqlDbType.VarChar, If(Pallet, "")))
     End Function
 
     Public Function CheckInBCKit(ByVal KitNo As String, ByVal LocID As String, ByVal StatusID As String) As String
-        Return KitMove("ITEM_NO=@ITEM_NO AND KIT_TYPE=@KIT_TYPE", "Kit Not Found.", KitNo, "KIT", LocID, StatusID, Nothing)
+        Return KitMove("Kit Not Found.", KitNo, "KIT", LocID, StatusID, Nothing)
     End Function
 
     Public Function CheckInBCCarton(ByVal CartonNo As String, ByVal LocID As String, ByVal StatusID As String) As String
-        Return KitMove("ITEM_NO=@ITEM_NO AND KIT_TYPE=@KIT_TYPE", "Carton Not Found.", CartonNo, "CARTON", LocID, StatusID, Nothing)
+        Return KitMove("Carton Not Found.", CartonNo, "CARTON", LocID, StatusID, Nothing)
     End Function
 
     ''' <summary>
     ''' Moves every carton and kit on the pallet.
     ''' </summary>
     Public Function CheckInBCPallet(ByVal PalletNo As String, ByVal LocID As String, ByVal StatusID As String) As String
-        Return KitMove("PALLET_NO=@ITEM_NO", "Pallet Not Found.", PalletNo, "", LocID, StatusID, Nothing)
+        Return KitMove("Pallet Not Found.", PalletNo, "", LocID, StatusID, Nothing)
     End Function
 
     Public Function CheckOutBCKit(ByVal PalletNo As String, ByVal KitNo As String, ByVal LocID As String, ByVal StatusID As String) As String
-        Return KitMove("ITEM_NO=@ITEM_NO AND KIT_TYPE=@KIT_TYPE", "Kit Not Found.", KitNo, "KIT", LocID, StatusID, PalletNo)
+        Return KitMove("Kit Not Found.", KitNo, "KIT", LocID, StatusID, PalletNo)
     End Function
 
     Public Function CheckOutBCCarton(ByVal PalletNo As String, ByVal CartonNo As String, ByVal LocID As String, ByVal StatusID As String) As String
-        Return KitMove("ITEM_NO=@ITEM_NO AND KIT_TYPE=@KIT_TYPE", "Carton Not Found.", CartonNo, "CARTON", LocID, StatusID, PalletNo)
+        Return KitMove("Carton Not Found.", CartonNo, "CARTON", LocID, StatusID, PalletNo)
     End Function
 
     Public Function PalletLoad(ByVal PalletNo As String, ByVal CartonNo As String) As String
