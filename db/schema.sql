@@ -10,7 +10,7 @@ CREATE TABLE AdjustmentReason (ID BIGINT IDENTITY(1,1) PRIMARY KEY, Name VARCHAR
 CREATE TABLE BinLocation (ID BIGINT IDENTITY(1,1) PRIMARY KEY, LocationID BIGINT, Code VARCHAR(20), BinType VARCHAR(20));
 CREATE TABLE PartQty (ID BIGINT IDENTITY(1,1) PRIMARY KEY, PartID BIGINT, LocationID BIGINT, QtyOnHand FLOAT, QtyShort FLOAT, QtyOnOrder FLOAT, Source VARCHAR(50), TranID BIGINT, EditedDate DATETIME);
 CREATE TABLE Transfers (ID BIGINT IDENTITY(1,1) PRIMARY KEY, LocationFromID BIGINT, LocationToID BIGINT);
-CREATE TABLE TransferItems (ID BIGINT IDENTITY(1,1) PRIMARY KEY, TransferID BIGINT, Row INT, PartID BIGINT, TransferQty FLOAT, ShippedQty FLOAT);
+CREATE TABLE TransferItems (ID BIGINT IDENTITY(1,1) PRIMARY KEY, TransferID BIGINT, Row INT, PartID BIGINT, TransferQty FLOAT, ShippedQty FLOAT DEFAULT 0);
 CREATE TABLE ScanDataLog (ID BIGINT IDENTITY(1,1) PRIMARY KEY, PartType VARCHAR(10), TranType VARCHAR(10), TranDate DATETIME, LocationID BIGINT, TranID BIGINT, SN VARCHAR(50), PartID BIGINT, QtyOrig FLOAT, QtyNew FLOAT, Qty FLOAT, LocOrig VARCHAR(20), LocNew VARCHAR(20), ScannerID VARCHAR(50), TxfrLoaded BIT, EnteredBy VARCHAR(50), EnteredDate DATETIME, EditedBy VARCHAR(50), EditedDate DATETIME);
 -- Kit tables (reached through the Oracle client, in the same database). A kit item is a kit or a
 -- carton (KIT_TYPE KIT or CARTON); a pallet is the PALLET_NO that its cartons and kits carry.

@@ -272,11 +272,11 @@ Module MainMod
     End Function
 
     ''' <summary>
-    ''' The ticket's row at the user's location, or Nothing with the reason when there is none or
-    ''' it is deleted.
+    ''' The row of the ticket with that ID or barcode (ALU) at the user's location, or Nothing with
+    ''' the reason when there is none or it is deleted.
     ''' </summary>
     Private Function GetMasterTicket(ByVal SN As String, ByRef Reason As String) As DataRow
-        Dim ds As DataSet = GetDS("SELECT ID,PartID,Qty,ISNULL(Location,'') AS Location,ISNULL(Deleted,0) AS Deleted FROM PartSNMasterTicket WHERE CAST(ID AS VARCHAR)=@SN AND LocationID=@LocationID", "PartSNMasterTicket", SNParam(SN))
+        Dim ds As DataSet = GetDS("SELECT ID,PartID,Qty,ISNULL(Location,'') AS Location,ISNULL(Deleted,0) AS Deleted FROM PartSNMasterTicket WHERE (CAST(ID AS VARCHAR)=@SN OR ALU=@SN) AND LocationID=@LocationID", "PartSNMasterTicket", SNParam(SN))
         Reason = ""
         If ds.Tables(0).Rows.Count = 0 Then
             Reason = "Master Ticket Not Found."
@@ -290,7 +290,7 @@ Module MainMod
 
     ''' <summary>
     ''' Sets the ticket's quantity (QtyNew, or as it is when Nothing) and location (LocNew, or as
-    ''' it is when Nothing), and logs the change as TranType.
+    ''' it is when Nothing), and logs the change as TranType; a count (CT) also sets its counted date.
     ''' </summary>
     Private Function ChangeMasterTicket(ByVal SN As String, ByVal TranType As String, ByVal TranID As Long, ByVal QtyNew As Object, ByVal LocNew As String) As String
         Dim Reason As String = ""
@@ -298,9 +298,9 @@ Module MainMod
         If Ticket Is Nothing Then Return Reason
         If QtyNew Is Nothing Then QtyNew = Ticket("Qty")
         If LocNew Is Nothing Then LocNew = Ticket("Location")
-        Dim Params As List(Of SqlParameter) = ScanLogParams("MT", TranType, TranID, SN, Ticket("PartID"), Ticket("Qty"), QtyNew, QtyNew - Ticket("Qty"), Ticket("Location"), LocNew)
+        Dim Params As List(Of SqlParameter) = ScanLogParams("MT", TranType, TranID, CStr(Ticket("ID")), Ticket("PartID"), Ticket("Qty"), QtyNew, QtyNew - Ticket("Qty"), Ticket("Location"), LocNew)
         Params.Add(Param("@Location", SqlDbType.VarChar, LocNew))
-        Return RunSQL(SCAN_LOG_SQL & " UPDATE PartSNMasterTicket SET Qty=@QtyNew,Location=@Location,EditedBy=@EnteredBy,EditedDate=GETDATE() WHERE ID=@SN;", 0, Params.ToArray())
+        Return RunSQL(SCAN_LOG_SQL & " UPDATE PartSNMasterTicket SET Qty=@QtyNew,Location=@Location,EditedBy=@EnteredBy,EditedDate=GETDATE()" & If(TranType = "CT", ",CountedDate=GETDATE()", "") & " WHERE ID=@SN;", 0, Params.ToArray())
     End Function
 
     Public Function CheckOutMT(ByVal SN As String, ByVal PartID As String, ByVal TicketQty As String, ByVal Qty As String, ByVal WorkstationID As Long, ByVal WorkstationName As String) As String
@@ -323,9 +323,7 @@ Module MainMod
     End Function
 
     Public Function CountMT(ByVal SN As String, ByVal Location As String, ByVal Qty As Double) As String
-        Dim Msg As String = ChangeMasterTicket(SN, "CT", 0, Qty, Location)
-        If Msg = "" Then Msg = RunSQL("UPDATE PartSNMasterTicket SET CountedDate=GETDATE() WHERE ID=@SN", 0, SNParam(SN))
-        Return Msg
+        Return ChangeMasterTicket(SN, "CT", 0, Qty, Location)
     End Function
 
     ''' <summary>
@@ -418,9 +416,16 @@ Module MainMod
         Return Msg
     End Function
 
+    ''' <summary>
+    ''' Moves a serial to a location, and logs its ID, part and the bin it had before.
+    ''' </summary>
     Public Function UpdateLocationFG(ByVal SN As String, ByVal Location As String, ByVal ReasonID As Long) As String
+        Dim Serial As DataSet = GetDS("SELECT ID,PartID,ISNULL(Bin,'') AS Bin FROM PartSN WHERE (CAST(ID AS VARCHAR)=@SN OR ALU=@SN) AND LocationID=@LocationID", "PartSN", SNParam(SN))
         Dim Msg As String = FabricSetLocation(SN, Location)
-        If Msg = "" Then Msg = RunSQL(SCAN_LOG_SQL, 0, ScanLogParams("FG", "LU", ReasonID, SN, 0, 0, 0, 0, "", Location).ToArray())
+        If Msg = "" Then
+            Dim Row As DataRow = Serial.Tables(0).Rows(0)
+            Msg = RunSQL(SCAN_LOG_SQL, 0, ScanLogParams("FG", "LU", ReasonID, CStr(Row("ID")), Row("PartID"), 0, 0, 0, Row("Bin"), Location).ToArray())
+        End If
         Return Msg
     End Function
 
@@ -554,10 +559,11 @@ Module MainMod
 
 #Region "Check In and Out"
     ''' <summary>
-    ''' Checks a serial in at a finished goods location: it is in stock (scanned) there.
+    ''' Checks a serial in at a finished goods location: it is in stock (scanned) there, and no
+    ''' longer checked out to a line.
     ''' </summary>
     Public Function CheckInBC(ByVal SN As String, ByVal Location As String) As String
-        Return UpdateRoll(SN, "Bin=@Location,ScannedDate=GETDATE()", Function(Roll) "", Param("@Location", SqlDbType.VarChar, Location))
+        Return UpdateRoll(SN, "Bin=@Location,ScannedDate=GETDATE(),ScheduleID=NULL", Function(Roll) "", Param("@Location", SqlDbType.VarChar, Location))
     End Function
 
     ''' <summary>

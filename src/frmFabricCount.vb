@@ -78,8 +78,9 @@ Public Class frmFabricCount
                 End If
             ElseIf Strings.Left(BC, 2) = frmMainMenu.LOCATION_HEADER Then
                 txtLocation.Text = Strings.Right(BC, Len(BC) - 2)
-                ' The part box still holds this location scan, so only a part left in it is counted.
-                If txtLocation.Text <> "" And txtPartNumber.Text <> BC Then
+                ' A typed location is left in the part box; a part left there is counted.
+                If txtPartNumber.Text = BC Then txtPartNumber.Text = ""
+                If txtLocation.Text <> "" And txtPartNumber.Text <> "" Then
                     CallCount()
                 End If
             Else

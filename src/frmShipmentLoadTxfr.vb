@@ -84,10 +84,10 @@ Public Class frmShipmentLoadTxfr
         txtLoadID2.Text = ""
         txtTransferID.Text = ""
         txtTransferID2.Text = ""
+        txtLoadID.Focus()
         dgParts.DataSource = Nothing
         dgParts.Update()
         txtSN.Text = ""
-        txtLoadID.Focus()
     End Sub
 
     Private Sub ProcessBC(ByVal BC As String)

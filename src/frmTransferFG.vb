@@ -88,10 +88,10 @@ Public Class frmTransferFG
     Private Sub ClearForm()
         txtTransferID.Text = ""
         txtTransferID2.Text = ""
+        txtSN.Focus()
         dgParts.DataSource = Nothing ' Clear out datagrid
         dgParts.Update()
         txtSN.Text = ""
-        txtSN.Focus()
     End Sub
 
     ''' <summary>

@@ -74,10 +74,10 @@ Public Class frmTransferFGIn
     Private Sub ClearForm()
         txtTransferID.Text = ""
         txtTransferID2.Text = ""
+        txtSN.Focus()
         dgParts.DataSource = Nothing
         dgParts.Update()
         txtSN.Text = ""
-        txtSN.Focus()
     End Sub
 
     Private Sub ProcessBC(ByVal BC As String)

@@ -49,6 +49,15 @@ Public Class CheckTests
         Assert.Equal(2L, Database.Sql("SELECT COUNT(*) FROM PartSN WHERE ScheduleID='5' AND Bin='F-01'"))
         Assert.Equal({"Invalid BC: Invalid Barcode Scanned."}, Database.Answer(Sub() Database.Scan("4009")))
         Database.Close(CheckOut)
+        Dim CheckIn As frmCheckIn = Database.Open(Of frmCheckIn)(Menu.btnCheckIn)
+        Database.Scan("LOF-01")
+        Database.Scan("SN4001")
+        Database.Close(CheckIn)
+        CheckOut = Database.Activate(New frmCheckOut)
+        CheckOut.EnableScanner()
+        Assert.Empty(Database.Answer(Sub() Array.ForEach({"LOF-01", "LIN6", "4001", "COMPLETE"}, AddressOf Database.Scan)))
+        Assert.Equal("6", Database.Sql("SELECT ScheduleID FROM PartSN WHERE ID=4001"))
+        Database.Close(CheckOut)
     End Sub
 
     <Fact>

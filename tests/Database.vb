@@ -111,6 +111,15 @@ Public Class Database
     End Sub
 
     ''' <summary>
+    ''' Taps a cell of a grid, as a user does: the grid takes the focus and edits the cell.
+    ''' </summary>
+    Public Shared Sub Tap(ByVal Grid As DataGrid, ByVal Row As Integer, ByVal Column As Integer)
+        Grid.Focus()
+        Dim Cell As Drawing.Rectangle = Grid.GetCellBounds(Row, Column)
+        GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid, New Object() {New MouseEventArgs(MouseButtons.Left, 1, Cell.X + 2, Cell.Y + 2, 0)})
+    End Sub
+
+    ''' <summary>
     ''' Runs an action of a screen, answering each message box it shows with the next answer
     ''' (OK once the answers run out), and returns the texts of the boxes it showed.
     ''' </summary>

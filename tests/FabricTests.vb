@@ -56,9 +56,10 @@ Public Class FabricTests
     <Fact>
     Public Sub CountRecordsRollsAtTheLocationScannedFirst()
         Dim Count As frmFabricCount = Database.Open(Of frmFabricCount)(Menu.btnCount)
-        Assert.Empty(Database.Answer(Sub() Database.Enter(Count.txtPartNumber, "LOR-02")))
-        Database.Enter(Count.txtPartNumber, "FR101")
+        Assert.Empty(Database.Answer(Sub() Database.Scan("LOR-02")))
         Database.Scan("FR102")
+        Assert.Empty(Database.Answer(Sub() Database.Enter(Count.txtPartNumber, "LOR-02")))
+        Database.Enter(Count.txtPartNumber, Count.txtPartNumber.Text & "FR101")
         Assert.Equal("R-02", Database.Bin(101))
         Assert.Equal("R-02", Database.Bin(102))
         Assert.Equal(2L, Database.Sql("SELECT COUNT(*) FROM PartSN WHERE CountedDate IS NOT NULL"))

@@ -11,7 +11,7 @@ Public Class FinishedGoodsTests
             "INSERT INTO BinLocation (LocationID,Code,BinType) VALUES (1,'F-01','FG'),(1,'F-02','FG'),(1,'M-01','MT');" & _
             "INSERT INTO AdjustmentReason (ID,Name) VALUES (1,'Moved');" & _
             "INSERT INTO Transfers (ID,LocationFromID,LocationToID) VALUES (600,1,2),(601,2,1);" & _
-            "INSERT INTO TransferItems (ID,TransferID,Row,PartID,TransferQty,ShippedQty) VALUES (6,600,1,30,2,0),(8,601,1,30,2,0);" & _
+            "INSERT INTO TransferItems (ID,TransferID,Row,PartID,TransferQty) VALUES (6,600,1,30,2),(8,601,1,30,2);" & _
             "INSERT INTO LoadItems (ID,LoadID,Stop,LO,PartID,Qty,ShipQty,BOQty) VALUES (7,700,1,1,30,3,1,0);")
         Menu.Show()
     End Sub
@@ -41,7 +41,7 @@ Public Class FinishedGoodsTests
         Database.Scan("FA402")
         Assert.Equal("F-02", Database.Bin(401))
         Assert.Equal("F-02", Database.Bin(402))
-        Assert.Equal(2L, Database.Sql("SELECT COUNT(*) FROM ScanDataLog WHERE PartType='FG' AND TranType='LU' AND LocNew='F-02'"))
+        Assert.Equal(2L, Database.Sql("SELECT COUNT(*) FROM ScanDataLog WHERE PartType='FG' AND TranType='LU' AND SN IN ('401','402') AND PartID=30 AND LocOrig='F-01' AND LocNew='F-02'"))
         Assert.Equal("Roll Not Found.", MainMod.UpdateLocationFG("409", "F-02", 1))
         Database.Close(Update)
     End Sub
@@ -62,6 +62,7 @@ Public Class FinishedGoodsTests
         Assert.Empty(Database.Answer(Sub() Database.Enter(Transfer.txtTransferID, "TR600")))
         Database.Enter(Transfer.txtSN, "FG401")
         Assert.Equal(1.0, CType(Transfer.dgParts.DataSource, DataTable).Rows(0)(1))
+        Database.Tap(Transfer.dgParts, 0, 2)
         Assert.Equal("Transfer Complete", Database.Answer(Sub() Database.Scan("FA402"))(0).Split(":"c)(0))
         Assert.Equal(2.0, Database.Sql("SELECT QtyShort FROM PartQty WHERE PartID=30"))
         Assert.Equal({"Part Not Found on Load: This Part was not found on this Transfer."}, Database.Answer(Sub() Database.Enter(Transfer.txtSN, "FG403")))
@@ -87,6 +88,7 @@ Public Class FinishedGoodsTests
         Database.Enter(Transfer.txtTransferID, "TR601")
         Database.Enter(Transfer.txtSN, "FG401")
         Assert.Equal(1.0, CType(Transfer.dgParts.DataSource, DataTable).Rows(0)(1))
+        Database.Tap(Transfer.dgParts, 0, 2)
         Assert.Equal({"Transfer Complete: This Transfer is complete."}, Database.Answer(Sub() Database.Scan("FA402")))
         Assert.Equal(-2.0, Database.Sql("SELECT QtyShort FROM PartQty WHERE PartID=30"))
         Assert.Equal({"Part Not Found on Load: This Part was not found on this Transfer."}, Database.Answer(Sub() Database.Enter(Transfer.txtSN, "FG403")))
@@ -111,10 +113,8 @@ Public Class FinishedGoodsTests
         Assert.Equal({"Part Not Found on Load: This Part was not found on this load."}, Database.Answer(Sub() Database.Enter(Load.txtSN, "FG403")))
         Database.Answer(Sub() Database.Enter(Load.txtSN, "FG402"), DialogResult.Yes)
         Assert.Equal(2.0, Database.Sql("SELECT ShipQty FROM LoadItems WHERE ID=7"))
-        ' Mono's DataGrid fails on leaving its edit box once its data source is cleared, so the
-        ' focus goes back to the serial box before each double-click, as after a scan.
         Dim BackOrder As Func(Of DialogResult, List(Of String)) = Function(Choice)
-                                                                      Load.txtSN.Focus()
+                                                                      Database.Tap(Load.dgParts, 0, 2)
                                                                       Return Database.Answer(Sub() GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Load.dgParts, New Object() {EventArgs.Empty}), Choice)
                                                                   End Function
         BackOrder(DialogResult.Yes)

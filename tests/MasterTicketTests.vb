@@ -8,7 +8,7 @@ Public Class MasterTicketTests
     Public Sub New(ByVal Db As Database)
         Database.Reset("INSERT INTO PartCategory (ID,Name,Fabric) VALUES (1,'Fabric',1),(2,'Frames',0);" & _
             "INSERT INTO Part (ID,Name,Description,CategoryID) VALUES (20,'MTP1','Cushion Cover',1),(21,'MTP2','Frame',2),(22,'MTP3','Spring',2);" & _
-            "INSERT INTO PartSNMasterTicket (ID,PartID,LocationID,ALU,Qty,Location,Deleted) VALUES (201,20,1,'KA201',10,'M-01',0),(202,20,1,'KA202',8,'M-01',0),(203,21,1,'KA203',5,'M-02',1),(204,22,1,'KA204',5,'M-02',0),(205,21,1,'KA205',5,'M-02',0);" & _
+            "INSERT INTO PartSNMasterTicket (ID,PartID,LocationID,ALU,Qty,Location,Deleted) VALUES (201,20,1,'KA201',10,'M-01',0),(202,20,1,'KA202',8,'M-01',0),(203,21,1,'KA203',5,'M-02',1),(204,22,1,'KA204',5,'M-02',0),(205,21,1,'B0205',5,'M-01',0);" & _
             "INSERT INTO LinesUpholstery (ID,LocationID,Name) VALUES (1,1,'Line A'),(2,1,'Line B'),(3,2,'Other Plant');" & _
             "INSERT INTO AdjustmentReason (ID,Name) VALUES (1,'Damaged'),(2,'Recount');" & _
             "INSERT INTO BinLocation (LocationID,Code,BinType) VALUES (1,'M-01','MT'),(1,'M-02','MT'),(1,'F-01','FG');" & _
@@ -78,10 +78,10 @@ Public Class MasterTicketTests
         Assert.Equal({"Invalid Info: You must enter a Reason, SN, and Location."}, Database.Answer(Sub() Database.Enter(Update.txtSN, "MT201")))
         Update.cmbReason.SelectedIndex = 0
         Database.Enter(Update.txtSN, "MT201")
-        Database.Scan("MT202")
+        Assert.Empty(Database.Answer(Sub() Database.Scan("B0205")))
         Assert.Equal("M-02", Database.Sql("SELECT Location FROM PartSNMasterTicket WHERE ID=201"))
-        Assert.Equal("M-02", Database.Sql("SELECT Location FROM PartSNMasterTicket WHERE ID=202"))
-        Assert.Equal(2L, Database.Sql("SELECT COUNT(*) FROM ScanDataLog WHERE TranType='LU' AND LocOrig='M-01' AND LocNew='M-02'"))
+        Assert.Equal("M-02", Database.Sql("SELECT Location FROM PartSNMasterTicket WHERE ID=205"))
+        Assert.Equal(2L, Database.Sql("SELECT COUNT(*) FROM ScanDataLog WHERE TranType='LU' AND LocOrig='M-01' AND LocNew='M-02' AND SN IN ('201','205')"))
         Database.Enter(Update.txtLocation, "LOF-01")
         Assert.Equal({"Invalide Location: Invalid Location."}, Database.Answer(Sub() Database.Enter(Update.txtSN, "MT201")))
         Assert.Equal("Master Ticket Deleted.", MainMod.UpdateLocationMT("203", "M-01", 1))
@@ -113,13 +113,13 @@ Public Class MasterTicketTests
         Database.Enter(Count.txtSN, "MT201")
         Assert.Equal("10", Count.txtMasterTicketQty.Text)
         Database.Enter(Count.txtMasterTicketQty, "7")
-        Database.Scan("MT204")
+        Database.Scan("B0205")
         Assert.Equal("", Count.txtMasterTicketQty.Text)
-        Database.Enter(Count.txtMasterTicketQty, "3")
+        Assert.Empty(Database.Answer(Sub() Database.Enter(Count.txtMasterTicketQty, "3")))
         Assert.Equal(7.0, TicketQty(201))
-        Assert.Equal(3.0, TicketQty(204))
-        Assert.Equal("M-02", Database.Sql("SELECT Location FROM PartSNMasterTicket WHERE ID=201"))
-        Assert.NotNull(Database.Sql("SELECT CountedDate FROM PartSNMasterTicket WHERE ID=204"))
+        Assert.Equal(3.0, TicketQty(205))
+        Assert.Equal("M-02", Database.Sql("SELECT Location FROM PartSNMasterTicket WHERE ID=205"))
+        Assert.Equal(2L, Database.Sql("SELECT COUNT(*) FROM PartSNMasterTicket WHERE CountedDate IS NOT NULL"))
         Database.Enter(Count.txtLocation, "LOX-99")
         Database.Enter(Count.txtSN, "MT202")
         Assert.Equal({"Invalide Location: Invalid Location."}, Database.Answer(Sub() Database.Enter(Count.txtMasterTicketQty, "8")))
