@@ -340,10 +340,10 @@ Module MainMod
 #Region "Fabric"
     ''' <summary>
     ''' Sets columns of a roll at the user's location; "Roll Not Found." when there is none, and
-    ''' Refuse's reason when the roll's row meets it.
+    ''' Refuse's reason when the roll's row as it was (ID, PartID, Bin, ScheduleID, EmptyDate) meets it.
     ''' </summary>
     Private Function UpdateRoll(ByVal SN As String, ByVal SetColumns As String, ByVal Refuse As Func(Of DataRow, String), ByVal ParamArray Params() As SqlParameter) As String
-        Dim ds As DataSet = GetDS("SELECT ScheduleID,EmptyDate FROM PartSN WHERE (CAST(ID AS VARCHAR)=@SN OR ALU=@SN) AND LocationID=@LocationID", "PartSN", SNParam(SN))
+        Dim ds As DataSet = GetDS("SELECT ID,PartID,ISNULL(Bin,'') AS Bin,ScheduleID,EmptyDate FROM PartSN WHERE (CAST(ID AS VARCHAR)=@SN OR ALU=@SN) AND LocationID=@LocationID", "PartSN", SNParam(SN))
         If ds.Tables(0).Rows.Count = 0 Then Return "Roll Not Found."
         Dim Reason As String = Refuse(ds.Tables(0).Rows(0))
         If Reason <> "" Then Return Reason
@@ -420,12 +420,12 @@ Module MainMod
     ''' Moves a serial to a location, and logs its ID, part and the bin it had before.
     ''' </summary>
     Public Function UpdateLocationFG(ByVal SN As String, ByVal Location As String, ByVal ReasonID As Long) As String
-        Dim Serial As DataSet = GetDS("SELECT ID,PartID,ISNULL(Bin,'') AS Bin FROM PartSN WHERE (CAST(ID AS VARCHAR)=@SN OR ALU=@SN) AND LocationID=@LocationID", "PartSN", SNParam(SN))
-        Dim Msg As String = FabricSetLocation(SN, Location)
-        If Msg = "" Then
-            Dim Row As DataRow = Serial.Tables(0).Rows(0)
-            Msg = RunSQL(SCAN_LOG_SQL, 0, ScanLogParams("FG", "LU", ReasonID, CStr(Row("ID")), Row("PartID"), 0, 0, 0, Row("Bin"), Location).ToArray())
-        End If
+        Dim Serial As DataRow = Nothing
+        Dim Msg As String = UpdateRoll(SN, "Bin=@Location", Function(Roll)
+                                                                Serial = Roll
+                                                                Return ""
+                                                            End Function, Param("@Location", SqlDbType.VarChar, Location))
+        If Msg = "" Then Msg = RunSQL(SCAN_LOG_SQL, 0, ScanLogParams("FG", "LU", ReasonID, CStr(Serial("ID")), Serial("PartID"), 0, 0, 0, Serial("Bin"), Location).ToArray())
         Return Msg
     End Function
 
