@@ -77,6 +77,14 @@ Module MainMod
         Return CDbl(Value)
     End Function
 
+    ''' <summary>
+    ''' What is typed into the box of one kind of barcode, with that kind's header as its scan has.
+    ''' </summary>
+    Public Function WithHeader(ByVal Header As String, ByVal Text As String) As String
+        If Strings.Left(Text, Len(Header)) = Header Then Return Text
+        Return Header & Text
+    End Function
+
 #Region "Login"
     Public Function UserLogin(ByVal UserID As String) As String
         Dim Location As Object = GetScalar("SELECT LocationID FROM Users WHERE UserID=@UserID", Param("@UserID", SqlDbType.VarChar, UserID))
@@ -459,12 +467,13 @@ Module MainMod
             cm.CommandText = SQL
             cm.Parameters.AddRange(Params)
             cm.Parameters.Add(Param("@EDITED_BY", SqlDbType.VarChar, frmMainMenu.CurrentUser))
-            If cm.ExecuteNonQuery() = 0 Then Return NotFound
+            Dim Affected As Integer = cm.ExecuteNonQuery()
+            cn.Commit()
+            If Affected = 0 Then Return NotFound
             Return ""
         Catch ex As OracleException
             Return ex.Message
         Finally
-            cn.Commit()
             cn.Close()
         End Try
     End Function
@@ -482,11 +491,12 @@ Module MainMod
             cm.Connection = cn
             cm.CommandText = "SELECT KIT_TYPE FROM KIT_ITEMS WHERE ITEM_NO=@ITEM_NO"
             cm.Parameters.Add(Param("@ITEM_NO", SqlDbType.VarChar, Number))
-            Return UCase(CStr(If(cm.ExecuteScalar(), "")))
+            Dim Type As Object = cm.ExecuteScalar()
+            cn.Commit()
+            Return UCase(CStr(If(Type, "")))
         Catch ex As OracleException
             Return ""
         Finally
-            cn.Commit()
             cn.Close()
         End Try
     End Function

@@ -51,7 +51,8 @@ Module Settings
   End Sub
 
   Private Sub _Load(Optional ByVal filename As String = "Settings.xml")
-    _data = New Dictionary(Of String, DataListItem)
+    ' The settings are read into a new list, which replaces the old one only once all is read.
+    Dim data As New Dictionary(Of String, DataListItem)
 
     Dim doc As New Xml.XmlDocument
     ' No external DTDs or entities are fetched while loading.
@@ -72,8 +73,9 @@ Module Settings
       d.value = node.Attributes("value").Value
       d.name = node.Attributes("name").Value
       ' A duplicate key makes Add throw.
-      _data.Add(d.key, d)
+      data.Add(d.key, d)
     Next
+    _data = data
   End Sub
 
   Private Sub _Save(Optional ByVal filename As String = "Settings.xml")

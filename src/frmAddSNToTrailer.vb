@@ -20,6 +20,7 @@ Public Class frmAddSNToTrailer
     ''' </summary>
     Private Sub frmCheckIn_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         If frmMainMenu.SCANNERLIVE Then
+            If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
             'create BarcodeApp's object
             myScanSampleAPI = New MC3100ScannerApp.API
             'Init reader

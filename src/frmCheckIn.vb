@@ -7,6 +7,7 @@ Public Class frmCheckIn
 
 
     Private Sub frmCheckIn_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
+        If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
         myScanSampleAPI = New MC3100ScannerApp.API
         isReaderInitiated = myScanSampleAPI.InitReader
         myScanSampleAPI.isBackground = False

@@ -22,6 +22,7 @@ Public Class frmCheckInMT
 
     Private Sub Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         If frmMainMenu.SCANNERLIVE Then
+            If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
             myScanSampleAPI = New API()
             isReaderInitiated = myScanSampleAPI.InitReader()
             myScanSampleAPI.isBackground = False

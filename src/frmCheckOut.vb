@@ -34,6 +34,10 @@ Public Class frmCheckOut
         Me.Hide()
     End Sub
 
+    Private Sub frmCheckOut_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        EnableScanner()
+    End Sub
+
     Private Sub frmCheckOut_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
         DisableScanner()
     End Sub

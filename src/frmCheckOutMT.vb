@@ -13,6 +13,7 @@ Public Class frmCheckOutMT
     ''' </summary>
     Private Sub Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         If frmMainMenu.SCANNERLIVE Then
+            If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
             myScanSampleAPI = New MC3100ScannerApp.API()
             isReaderInitiated = myScanSampleAPI.InitReader()
             myScanSampleAPI.isBackground = False

@@ -108,8 +108,9 @@ Public Class frmCount
                 ' The location stays in its box after the scan and is reused by every later count
                 ' until another location is scanned.
                 txtLocation.Text = Strings.Right(BC, Len(BC) - 2)
-                ' The part box still holds this location scan, so only a part left in it is counted.
-                If txtLocation.Text <> "" And txtPartNumber.Text <> BC Then
+                ' A typed location is left in the part box; a part left there is counted.
+                If txtPartNumber.Text = BC Then txtPartNumber.Text = ""
+                If txtLocation.Text <> "" And txtPartNumber.Text <> "" Then
                     CallCount()
                 End If
             Else

@@ -10,6 +10,7 @@ Public Class frmCountFG
 
     Private Sub Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         If frmMainMenu.SCANNERLIVE = True Then
+            If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
             'Scanner Stuff
             myScanSampleAPI = New MC3100ScannerApp.API
             isReaderInitiated = myScanSampleAPI.InitReader
@@ -128,7 +129,7 @@ Public Class frmCountFG
 
     Private Sub txtLocation_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtLocation.KeyPress
         If e.KeyChar = Chr(13) Then
-            ProcessBC(txtLocation.Text)
+            ProcessBC(WithHeader(frmMainMenu.LOCATION_HEADER, txtLocation.Text))
         End If
     End Sub
 

@@ -7,6 +7,7 @@ Public Class frmCountMT
 
     Private Sub Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         If frmMainMenu.SCANNERLIVE Then
+            If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
             myScanSampleAPI = New SelriRa.MC3100ScannerApp.API
 
             isReaderInitiated = myScanSampleAPI.InitReader

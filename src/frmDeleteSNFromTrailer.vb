@@ -10,6 +10,7 @@ Public Class frmDeleteSNFromTrailer
 #Region "BarCode Section"
     Private Sub frmCheckIn_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         If Not frmMainMenu.SCANNERLIVE Then Exit Sub
+        If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
         myScanSampleAPI = New MC3100ScannerApp.API()
         isReaderInitiated = myScanSampleAPI.InitReader()
         myScanSampleAPI.isBackground = False

@@ -8,6 +8,7 @@ Public Class frmFabricCheckOut
     Private isReaderInitiated As Boolean = False
 
     Private Sub frmCheckIn_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
         'Define Barcode Reader
         myScanSampleAPI = New MC3100ScannerApp.API
         'Initialize reader
@@ -145,7 +146,7 @@ Public Class frmFabricCheckOut
 
     Private Sub txtLocation_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtLocation.KeyPress
         If e.KeyChar = Microsoft.VisualBasic.ChrW(Keys.Enter) Then
-            Call ProcessBC(txtLocation.Text)
+            Call ProcessBC(WithHeader(frmMainMenu.LOCATION_HEADER, txtLocation.Text))
         End If
     End Sub
     Private Sub txtSID_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSID.KeyPress

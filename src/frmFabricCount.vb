@@ -17,6 +17,7 @@ Public Class frmFabricCount
     Private isReaderInitiated As Boolean = False
 
     Private Sub frmCheckIn_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
         ' A new scanner API is created and armed on every activation. The read handler is attached
         ' before StartRead so the first scan reaches this form.
         myScanSampleAPI = New SelriRa.MC3100ScannerApp.API

@@ -20,6 +20,7 @@ Public Class frmFabricEmptyRoll
     ''' so the first scan is delivered here.
     ''' </summary>
     Private Sub frmCheckIn_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
         myScanSampleAPI = New SelriRa.MC3100ScannerApp.API
         isReaderInitiated = myScanSampleAPI.InitReader()
         myScanSampleAPI.isBackground = False

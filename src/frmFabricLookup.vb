@@ -8,6 +8,7 @@ Public Class frmFabricLookup
     Private isReaderInitiated As Boolean = False
 
     Private Sub frmCheckIn_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
         myScanSampleAPI = New MC3100ScannerApp.API()
         ' Create the API object
         isReaderInitiated = myScanSampleAPI.InitReader()

@@ -42,6 +42,7 @@ Public Class frmKitCheckIn
     End Sub
 
     Private Sub frmKitCheckIn_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        EnableScanner()
     End Sub
 
     Private Sub frmCheckIn_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
@@ -78,10 +79,10 @@ Public Class frmKitCheckIn
                 Me.cmbLocation.Items.Add(objdr.Item("LOC_DESC"))
                 Me.cmbLocationID.Items.Add(objdr.Item("LOC_ID"))
             End While
+            objConn.Commit()
         Catch exOracle As OracleException
             MessageBox.Show(exOracle.ToString)
         Finally
-            objConn.Commit()
             objConn.Close()
         End Try
     End Sub
@@ -103,10 +104,10 @@ Public Class frmKitCheckIn
                 Me.cmbStatus.Items.Add(objdr.Item("STATUS_DESC"))
                 Me.cmbStatusID.Items.Add(objdr.Item("STATUS_ID"))
             End While
+            objConn.Commit()
         Catch exOracle As OracleException
             MessageBox.Show(exOracle.ToString)
         Finally
-            objConn.Commit()
             objConn.Close()
         End Try
     End Sub

@@ -23,6 +23,11 @@ Public Class frmKitCheckOut
         Return
     End Sub
 
+    Private Sub frmKitCheckOut_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        EnableScanner()
+        Return
+    End Sub
+
     ''' <summary>
     ''' The scanner is turned off whenever this form loses focus.
     ''' </summary>
@@ -61,10 +66,10 @@ Public Class frmKitCheckOut
                 cmbLocation.Items.Add(dr("LOC_DESC"))
                 cmbLocationID.Items.Add(dr("LOC_ID"))
             Loop
+            sql.Commit()
         Catch ex As OracleException
             MessageBox.Show(ex.ToString)
         Finally
-            sql.Commit()
             sql.Close()
         End Try
         Return
@@ -85,10 +90,10 @@ Public Class frmKitCheckOut
                 cmbStatus.Items.Add(dr("STATUS_DESC"))
                 cmbStatusID.Items.Add(dr("STATUS_ID"))
             Loop
+            sql.Commit()
         Catch ex As OracleException
             MessageBox.Show(ex.ToString)
         Finally
-            sql.Commit()
             sql.Close()
         End Try
         Return

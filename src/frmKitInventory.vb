@@ -54,10 +54,10 @@ Public Class frmKitInventory
                 cmbLocation.Items.Add(Rdr.Item("LOC_DESC"))
                 cmbLocationID.Items.Add(Rdr.Item("LOC_ID"))
             End While
+            Cnct.Commit()
         Catch OraExcept As CoreLab.Oracle.OracleException
             MessageBox.Show(OraExcept.ToString)
         Finally
-            Cnct.Commit()
             Cnct.Close()
         End Try
 
@@ -77,8 +77,8 @@ Public Class frmKitInventory
 
     Private Sub frmCheckIn_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LoadLocations()
-        ' Formatting to a date string and back drops the time of day.
-        dtDate.Value = CDate(Format(Now, "MM/dd/yyyy"))
+        ' Today is the date without the time of day.
+        dtDate.Value = Today
         ClearForm()
     End Sub
 
@@ -155,6 +155,7 @@ Public Class frmKitInventory
     End Sub
 
     Private Sub MenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
+        If KitRemove IsNot Nothing Then KitRemove.Dispose()
         KitRemove = New frmKitInventoryRemove
         KitRemove.Show()
         ' Runs after Show so the remove screen starts on this screen's date.

@@ -58,8 +58,8 @@ Public Class frmKitInventoryRemove
     End Sub
 
     Private Sub ProcessBC(ByVal BC As String)
-        ' Reads are not switched back on at the end; only a server refusal or a later activation
-        ' turns them on again.
+        ' Reads are not switched back on at the end, since a removal hides the form; a refused
+        ' scan or a server refusal turns them on again.
         Barcode1.EnableScanner = False
         If Len(BC) > 3 Then
             If ValidKitNumber(BC) Or ValidCartonNumber(BC) Then
@@ -69,11 +69,13 @@ Public Class frmKitInventoryRemove
                 MsgBox = True
                 System.Windows.Forms.MessageBox.Show("Invalid Barcode Scanned.", "Invalid BC")
                 MsgBox = False
+                Barcode1.EnableScanner = True
             End If
         Else
             MsgBox = True
             System.Windows.Forms.MessageBox.Show("Invalid Barcodes Scanned.", "Invalid BC")
             MsgBox = False
+            Barcode1.EnableScanner = True
         End If
     End Sub
 

@@ -29,6 +29,10 @@ Public Class frmKitPalletLoad
         Me.Hide()
     End Sub
 
+    Private Sub frmKitPalletLoad_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        EnableScanner()
+    End Sub
+
     Private Sub frmCheckIn_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Deactivate
         DisableScanner()
     End Sub

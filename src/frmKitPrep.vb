@@ -36,10 +36,10 @@ Public Class frmKitPrep
                 cmbLocation.Items.Add(dr("LOC_DESC"))
                 cmbLocationID.Items.Add(dr("LOC_ID"))
             End While
+            cn.Commit()
         Catch ex As OracleException
             MessageBox.Show(ex.ToString)
         Finally
-            cn.Commit()
             cn.Close()
         End Try
     End Sub

@@ -25,6 +25,10 @@ Public Class frmKitStatusCheck
         Me.Hide()
     End Sub
 
+    Private Sub frmKitStatusCheck_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        EnableScanner()
+    End Sub
+
     Private Sub frmKitStatusCheck_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
         DisableScanner()
     End Sub
@@ -83,10 +87,10 @@ Public Class frmKitStatusCheck
             Else
                 MessageBox.Show("Pallet/Carton/Kit Not Found.", "Not Found")
             End If
+            cn.Commit()
         Catch ex As OracleException
             MessageBox.Show(ex.ToString)
         Finally
-            cn.Commit()
             cn.Close()
         End Try
     End Sub

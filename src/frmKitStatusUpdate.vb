@@ -33,6 +33,9 @@ Public Class frmKitStatusUpdate
         'Hide form, reshowing Main Menu
         Me.Hide()
     End Sub
+    Private Sub frmKitStatusUpdate_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        EnableScanner()
+    End Sub
     ''' <summary>
     ''' This keeps the scanner off while another form is active, so scans are not handled here.
     ''' </summary>
@@ -65,10 +68,10 @@ Public Class frmKitStatusUpdate
                 cmbLocation.Items.Add(dr("LOC_DESC"))
                 cmbLocationID.Items.Add(dr("LOC_ID"))
             End While
+            cn.Commit()
         Catch ex As OracleException
             MessageBox.Show(ex.ToString)
         Finally
-            cn.Commit()
             cn.Close()
         End Try
     End Sub
@@ -90,10 +93,10 @@ Public Class frmKitStatusUpdate
                 cmbStatus.Items.Add(dr("STATUS_DESC"))
                 cmbStatusID.Items.Add(dr("STATUS_ID"))
             End While
+            cn.Commit()
         Catch ex As OracleException
             MessageBox.Show(ex.ToString)
         Finally
-            cn.Commit()
             cn.Close()
         End Try
     End Sub

@@ -17,6 +17,7 @@ Public Class frmLocationUpdate
 
         If frmMainMenu.SCANNERLIVE Then
 
+            If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
             'Create new instance of api wrapper
             myScanSampleAPI = New MC3100ScannerApp.API
 

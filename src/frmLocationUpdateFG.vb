@@ -16,6 +16,7 @@ Public Class frmLocationUpdateFG
     ''' </summary>
     Private Sub Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         If frmMainMenu.SCANNERLIVE Then
+            If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
             myScanSampleAPI = New MC3100ScannerApp.API()
             isReaderInitiated = myScanSampleAPI.InitReader()
             myScanSampleAPI.isBackground = False
@@ -126,11 +127,10 @@ Public Class frmLocationUpdateFG
                 cmbReason.Items.Add(New ListItem(CStr(myReader("ID")), CStr(myReader("Name"))))
             Loop
             myReader.Close()
-
-            Cursor.Current = Cursors.Default
         Catch ex As Exception
             MessageBox.Show(ex.ToString())
         Finally
+            Cursor.Current = Cursors.Default
             myConn.Close()
         End Try
     End Sub
@@ -165,7 +165,7 @@ Public Class frmLocationUpdateFG
     End Sub
 
     Private Sub txtLocation_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtLocation.KeyPress
-        If e.KeyChar = ChrW(Keys.Enter) Then ProcessBC(txtLocation.Text)
+        If e.KeyChar = ChrW(Keys.Enter) Then ProcessBC(WithHeader(frmMainMenu.LOCATION_HEADER, txtLocation.Text))
     End Sub
 
     Private Sub btnUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdate.Click

@@ -10,6 +10,7 @@ Public Class frmLocationUpdateMT
    Private Sub Form_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
       'Locate your MC3000 reader and initiate the attachment of this application to it
       If frmMainMenu.SCANNERLIVE Then
+         If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
          ' A new reader API is created on every activation, matching the detach on Deactivate.
          myScanSampleAPI = New MC3100ScannerApp.API
          isReaderInitiated = myScanSampleAPI.InitReader()
@@ -148,12 +149,12 @@ Public Class frmLocationUpdateMT
             cmbReason.Items.Add(New ListItem(CStr(dr.Item("ID")), CStr(dr.Item("Name"))))
          End While
          dr.Close()
-         Cursor.Current = Cursors.Default
 
       Catch ex As Exception
          MessageBox.Show(ex.ToString)
       Finally
-         ' Closes the connection whether or not loading failed.
+         ' Resets the cursor and closes the connection whether or not loading failed.
+         Cursor.Current = Cursors.Default
          cn.Close()
       End Try
 

@@ -60,8 +60,8 @@ Public Class frmLookup2
 
             Cursor.Current = Cursors.WaitCursor
 
-            ' When both fields are filled, the serial number wins.
-            If itemSN <> "" Then
+            ' A serial number of more than two characters wins over the item number.
+            If itemSN <> "" And Len(itemSN) > 2 Then
                 ' Drops the first two characters of the serial. For example, "AB12345" (length 7)
                 ' becomes Right(s, 5) = "12345".
                 dgParts.DataSource = GetPartDS2_SN(Strings.Right(itemSN, Len(itemSN) - 2)).Tables(0)

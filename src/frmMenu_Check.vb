@@ -29,17 +29,20 @@ Public Class frmMenu_Check
 
 
     Private Sub btnLookup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookup.Click
+        If Not Lookup Is Nothing Then Lookup.Dispose()
         Lookup = New frmLookup
         Lookup.Show()
     End Sub
 
 
     Private Sub btnCheckIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCheckIn.Click
+        If Not CheckIn Is Nothing Then CheckIn.Dispose()
         CheckIn = New frmCheckIn
         CheckIn.Show()
     End Sub
 
     Private Sub btnCount_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCount.Click
+        If Not Count Is Nothing Then Count.Dispose()
         Count = New frmCount
         Count.Show()
     End Sub

@@ -34,26 +34,31 @@ Public Class frmMenu_Fabric
     End Sub
 
     Private Sub btnLookup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookup.Click
+        If Not Lookup Is Nothing Then Lookup.Dispose()
         Lookup = New frmFabricLookup
         Lookup.Show()
     End Sub
 
     Private Sub btnCount_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCount.Click
+        If Not Count Is Nothing Then Count.Dispose()
         Count = New frmFabricCount
         Count.Show()
     End Sub
 
     Private Sub btnCheckOut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCheckOut.Click
+        If Not CheckOut Is Nothing Then CheckOut.Dispose()
         CheckOut = New frmFabricCheckOut
         CheckOut.Show()
     End Sub
 
     Private Sub btnEmptyRoll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEmptyRoll.Click
+        If Not EmptyRoll Is Nothing Then EmptyRoll.Dispose()
         EmptyRoll = New frmFabricEmptyRoll
         EmptyRoll.Show()
     End Sub
 
     Private Sub btnSetLocation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetLocation.Click
+        If Not SetLocation Is Nothing Then SetLocation.Dispose()
         SetLocation = New frmFabricSetLocation
         SetLocation.Show()
     End Sub

@@ -40,7 +40,8 @@ Public Class frmMenu_FinishedGoods
 
     Private Sub btnShipLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShipmentLoad.Click
 
-        ' Each press creates a new screen, and the field keeps only the newest one.
+        ' Each press disposes the screen it made before and keeps only the new one.
+        If Not ShipLoad Is Nothing Then ShipLoad.Dispose()
         ShipLoad = New frmShipmentLoad
         ShipLoad.Show()
 
@@ -48,6 +49,7 @@ Public Class frmMenu_FinishedGoods
 
     Private Sub btnTransfer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTransferOut.Click
 
+        If Not TransferOut Is Nothing Then TransferOut.Dispose()
         TransferOut = New frmTransferFG
         TransferOut.Show()
 
@@ -55,6 +57,7 @@ Public Class frmMenu_FinishedGoods
 
     Private Sub btnLocationUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLocationUpdate.Click
 
+        If Not LocationUpdate Is Nothing Then LocationUpdate.Dispose()
         LocationUpdate = New frmLocationUpdateFG
         LocationUpdate.Show()
 
@@ -62,6 +65,7 @@ Public Class frmMenu_FinishedGoods
 
     Private Sub btnCount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCount.Click
 
+        If Not Count Is Nothing Then Count.Dispose()
         Count = New frmCountFG
         Count.Show()
 
@@ -69,6 +73,7 @@ Public Class frmMenu_FinishedGoods
 
     Private Sub btnLookup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookup.Click
 
+        If Not Lookup Is Nothing Then Lookup.Dispose()
         Lookup = New frmLookupFG
         Lookup.Show()
 
@@ -77,6 +82,7 @@ Public Class frmMenu_FinishedGoods
     Private Sub btnTransferIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTransferIn.Click
 
 
+        If Not TransferIn Is Nothing Then TransferIn.Dispose()
         TransferIn = New frmTransferFGIn
         TransferIn.Show()
 
@@ -84,6 +90,7 @@ Public Class frmMenu_FinishedGoods
 
     Private Sub btnShipmentLoadTxfr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShipmentLoadTxfr.Click
 
+        If Not ShipLoadTxfr Is Nothing Then ShipLoadTxfr.Dispose()
         ShipLoadTxfr = New frmShipmentLoadTxfr
         ShipLoadTxfr.Show()
 

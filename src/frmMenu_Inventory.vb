@@ -4,13 +4,15 @@ Public Class frmMenu_Inventory
     Private Lookup As frmLookup
 
     Private Sub btnCount_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCount.Click
-        ' Each click puts a new form in this field. Main Menu disposes only the one held last.
+        ' Each click disposes the form it made before and puts a new one in this field.
+        If Count IsNot Nothing Then Count.Dispose()
         Count = New frmCount
         Count.Show()
         Count.EnableScanner()
     End Sub
 
     Private Sub btnLookup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookup.Click
+        If Lookup IsNot Nothing Then Lookup.Dispose()
         Lookup = New frmLookup
         Lookup.Show()
         Lookup.EnableScanner()

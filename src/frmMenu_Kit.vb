@@ -58,12 +58,14 @@ Public Class frmMenu_Kit
     ''' Each press creates a new screen and replaces the field. The scanner is turned on after Show.
     ''' </summary>
     Private Sub btnCheckIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCheckIn.Click
+        If CheckIn IsNot Nothing Then CheckIn.Dispose()
         CheckIn = New frmKitCheckIn
         CheckIn.Show()
         CheckIn.EnableScanner()
     End Sub
 
     Private Sub btnCheckOut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCheckOut.Click
+        If Checkout IsNot Nothing Then Checkout.Dispose()
         Checkout = New frmKitCheckOut
         Checkout.Show()
         Checkout.EnableScanner()
@@ -73,6 +75,7 @@ Public Class frmMenu_Kit
     ''' This button starts hidden in the designer, so this handler runs only if it is made visible.
     ''' </summary>
     Private Sub btnStatusUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStatusUpdate.Click
+        If StatusUpdate IsNot Nothing Then StatusUpdate.Dispose()
         StatusUpdate = New frmKitStatusUpdate
         StatusUpdate.Show()
         StatusUpdate.EnableScanner()
@@ -82,16 +85,19 @@ Public Class frmMenu_Kit
     ''' Unlike check-in and check-out, this screen does not get an EnableScanner call.
     ''' </summary>
     Private Sub btnKitPrep_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKitPrep.Click
+        If KitPrep IsNot Nothing Then KitPrep.Dispose()
         KitPrep = New frmKitPrep
         KitPrep.Show()
     End Sub
 
     Private Sub btnInventory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInventory.Click
+        If Inventory IsNot Nothing Then Inventory.Dispose()
         Inventory = New frmKitInventory
         Inventory.Show()
     End Sub
 
     Private Sub btnKitStatusCheck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKitStatusCheck.Click
+        If KitStatus IsNot Nothing Then KitStatus.Dispose()
         KitStatus = New frmKitStatusCheck
         KitStatus.Show()
         KitStatus.EnableScanner()

@@ -4,7 +4,8 @@ Public Class frmMenu_Shipment
     Private ShipLoad As frmShipmentLoad
 
     Private Sub btnLookup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookup.Click
-        ' Each click puts a new form in this field. Main Menu disposes only the one held last.
+        ' Each click disposes the form it made before and puts a new one in this field.
+        If Lookup IsNot Nothing Then Lookup.Dispose()
         Lookup = New frmLookup2
         Lookup.Show()
         Lookup.EnableScanner()
@@ -24,6 +25,7 @@ Public Class frmMenu_Shipment
     End Sub
 
     Private Sub btnShipmentLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShipmentLoad.Click
+        If ShipLoad IsNot Nothing Then ShipLoad.Dispose()
         ShipLoad = New frmShipmentLoad
         ShipLoad.Show()
         ShipLoad.EnableScanner()

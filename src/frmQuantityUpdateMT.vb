@@ -15,6 +15,7 @@ Public Class frmQuantityUpdateMT
     ''' </summary>
     Private Sub Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         If frmMainMenu.SCANNERLIVE Then
+            If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
             myScanSampleAPI = New API
             isReaderInitiated = myScanSampleAPI.InitReader()
             myScanSampleAPI.isBackground = False
@@ -119,11 +120,10 @@ Public Class frmQuantityUpdateMT
             End While
 
             RS.Close()
-
-            Cursor.Current = Cursors.Default
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         Finally
+            Cursor.Current = Cursors.Default
             CON.Close()
         End Try
     End Sub

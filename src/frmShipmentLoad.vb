@@ -53,6 +53,7 @@ Public Class frmShipmentLoad
 
 		Row = dgParts.CurrentCell.RowNumber
 
+		If Not Lookup Is Nothing Then Lookup.Dispose()
 		Lookup = New frmLookup2
 		Lookup.Show()
         Lookup.EnableScanner()

@@ -28,6 +28,7 @@ Public Class frmShipmentLoadTxfr
     ''' </summary>
     Private Sub Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         If frmMainMenu.SCANNERLIVE = True Then
+            If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
             myScanSampleAPI = New MC3100ScannerApp.API
             isReaderInitiated = myScanSampleAPI.InitReader
             myScanSampleAPI.isBackground = False
@@ -315,7 +316,10 @@ Public Class frmShipmentLoadTxfr
                             Exit For
                         End If
                     Next
-                    If blnFound = True Then
+                    If blnFound = True And RightTransfer = False Then
+                        ' Its transfer lines can't be given back, so the serial stays on the load.
+                        MessageBox.Show("Part was found on Load but not on the Transfer. This item has not been removed.", "Part Not On Transfer")
+                    ElseIf blnFound = True Then
                         Msg = MessageBox.Show("This Serial Number was already added, do you want to remove it?", "SN Already Loaded", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                         If Msg = DialogResult.Yes Then
 
@@ -334,7 +338,7 @@ Public Class frmShipmentLoadTxfr
                             ' path. The following statements reuse them by name.
                             cm.Parameters.Add(New SqlParameter("@PartType", SqlDbType.VarChar)).Value = "FG"
                             cm.Parameters.Add(New SqlParameter("@TranType", SqlDbType.VarChar)).Value = "SL"
-                            cm.Parameters.Add(New SqlParameter("@TranID", SqlDbType.BigInt)).Value = tmpLoadItemIDLo
+                            cm.Parameters.Add(New SqlParameter("@TranID", SqlDbType.BigInt)).Value = ShipmentID
                             cm.Parameters.Add(New SqlParameter("@QtyOrig", SqlDbType.Float)).Value = 0
                             cm.Parameters.Add(New SqlParameter("@QtyNew", SqlDbType.Float)).Value = 1
                             cm.Parameters.Add(New SqlParameter("@Qty", SqlDbType.Float)).Value = 1
@@ -345,7 +349,7 @@ Public Class frmShipmentLoadTxfr
                             cm.ExecuteNonQuery()
 
                             'Write increase in scan qty
-                            UpdatePartQtyShort(PartID, LocPicture, "Ship Load Transfer", tmpLoadItemIDLo, 0, -1, 0)
+                            UpdatePartQtyShort(PartID, LocPicture, "Ship Load Transfer", ShipmentID, 0, -1, 0)
 
                             SQL = "INSERT INTO ScanDataLog (PartType,TranType,TranDate,LocationID,TranID,SN,PartID,QtyOrig,QtyNew,Qty,LocOrig,LocNew,ScannerID,TxfrLoaded,EnteredBy,EnteredDate,EditedBy,EditedDate) "
                             SQL += " VALUES (@PartType,@TranType,GETDATE(),@LocationID,@TranID,@SN,@PartID,@QtyOrig,@QtyNew,@Qty,@LocOrig,@LocNew,@ScannerID,0,@EnteredBy,GETDATE(),@EnteredBy,GETDATE());"
@@ -369,7 +373,7 @@ Public Class frmShipmentLoadTxfr
                             cm.ExecuteNonQuery()
 
                             'Write increase in scan qty
-                            UpdatePartQtyShort(PartID, LocBO, "Ship Load Transfer", tmpLoadItemIDLo, 0, -1, 0)
+                            UpdatePartQtyShort(PartID, LocBO, "Ship Load Transfer", ShipmentID, 0, -1, 0)
 
                             SQL = "INSERT INTO ScanDataLog (PartType,TranType,TranDate,LocationID,TranID,SN,PartID,QtyOrig,QtyNew,Qty,LocOrig,LocNew,ScannerID,TxfrLoaded,EnteredBy,EnteredDate,EditedBy,EditedDate) "
                             SQL += " VALUES (@PartType,@TranType,GETDATE(),@LocationID,@TranID,@SN,@PartID,@QtyOrig,@QtyNew,@Qty,@LocOrig,@LocNew,@ScannerID,0,@EnteredBy,GETDATE(),@EnteredBy,GETDATE());"
@@ -613,6 +617,7 @@ Public Class frmShipmentLoadTxfr
         Dim intPartNum As String
 
         'Show the lookup form
+        If Lookup IsNot Nothing Then Lookup.Dispose()
         Lookup = New frmLookupFG
         Lookup.Show()
 

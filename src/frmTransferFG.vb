@@ -30,6 +30,7 @@ Public Class frmTransferFG
 
     Private Sub Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         If frmMainMenu.SCANNERLIVE Then
+            If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
             myScanSampleAPI = New MC3100ScannerApp.API
             isReaderInitiated = myScanSampleAPI.InitReader()
             myScanSampleAPI.isBackground = False
@@ -424,6 +425,7 @@ Public Class frmTransferFG
         Dim currRow As Long = dgParts.CurrentCell.RowNumber
         Dim PartNumber As String
 
+        If Lookup IsNot Nothing Then Lookup.Dispose()
         Lookup = New frmLookupFG
         Lookup.Show()
 

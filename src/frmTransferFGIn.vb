@@ -20,6 +20,7 @@ Public Class frmTransferFGIn
     ''' </summary>
     Private Sub Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         If frmMainMenu.SCANNERLIVE = True Then
+            If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
             myScanSampleAPI = New MC3100ScannerApp.API
             isReaderInitiated = myScanSampleAPI.InitReader
             myScanSampleAPI.isBackground = False
@@ -359,8 +360,7 @@ Public Class frmTransferFGIn
     End Sub
 
     Private Sub btnBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
-        ' Only the last lookup form opened is disposed, since each Lookup click replaces the
-        ' reference.
+        ' Each Lookup click disposes the lookup form it opened before, so only the last is left.
         If Lookup IsNot Nothing Then
             Lookup.Dispose()
         End If
@@ -387,6 +387,7 @@ Public Class frmTransferFGIn
         ' The bounds check guards against a grid with no rows or a stale row after a reload.
         Dim row As Long = dgParts.CurrentCell.RowNumber
         Dim pn As String
+        If Lookup IsNot Nothing Then Lookup.Dispose()
         Lookup = New frmLookupFG
         Lookup.Show()
         If row >= 0 And row < dt.Rows.Count Then

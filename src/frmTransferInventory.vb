@@ -30,6 +30,7 @@ Public Class frmTransferInventory
             ' Because the API uses the Compact Framework Component, we do not have to attempt to launch this from the class, since the it is invoked automatically with an event handler being passed.
             ' Because C# can in code construct an event handler delegate, in VB we have to add a line with the AddressOf statement to assign the event handler.
 
+            If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
             ' Construct a new instance of the barcode reader API, note that the component will automatically create a new default instance of the reader
             myScanSampleAPI = New SelriRa.MC3100ScannerApp.API
 

@@ -26,6 +26,7 @@ Partial Public Class frmTransferMT
     Private Sub Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
 #If Not Debug Then
     If frmMainMenu.SCANNERLIVE = True Then
+        If Not myScanSampleAPI Is Nothing Then myScanSampleAPI.TermReader()
         '//Initialize BarcodeReader
         myScanSampleAPI = New MC3100ScannerApp.API
         '//Initialize MC3100 Reader 
@@ -290,10 +291,6 @@ Partial Public Class frmTransferMT
             And txtTransferQty.Text <> "" _
             And txtMasterTicketQty.Text <> "" Then
             Try
-                ' This runs before the connection opens. If it throws, nothing is logged and the
-                ' ticket quantity stays unchanged.
-                UpdatePartQtyShort(GetValue(txtPartID.Text), GetValue(frmMainMenu.LocationID), "MT Transfer", GetValue(txtTransferItemID.Text), 0, GetValue(txtTransferQty.Text), 0)
-
                 cn.ConnectionString = frmMainMenu.ConnectionString
                 cn.Open()
                 cm.Connection = cn
@@ -324,6 +321,8 @@ Partial Public Class frmTransferMT
                 ' The log insert and the ticket update are sent together as one batch on this
                 ' command.
                 cm.ExecuteScalar()
+                ' This runs after the batch, so a failed batch leaves the part quantity unchanged.
+                UpdatePartQtyShort(GetValue(txtPartID.Text), GetValue(frmMainMenu.LocationID), "MT Transfer", GetValue(txtTransferItemID.Text), 0, GetValue(txtTransferQty.Text), 0)
 
                 'Clear Master Ticket
                 txtSN.Text = ""
@@ -358,12 +357,13 @@ Partial Public Class frmTransferMT
 
     Private Sub txtLoadNumber_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTransferID.KeyPress
         If e.KeyChar = Chr(13) Then
-            ProcessBC(txtTransferID.Text)
+            ProcessBC(WithHeader(frmMainMenu.TRANSFER_HEADER, txtTransferID.Text))
         End If
     End Sub
     Private Sub btnLookup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookup.Click
         Dim rn As Long = dgParts.CurrentCell.RowNumber
         Dim PartNumber As String
+        If Lookup IsNot Nothing Then Lookup.Dispose()
         Lookup = New frmLookupMT
         Lookup.Show()
         If rn >= 0 Then

@@ -32,6 +32,10 @@ Public Class CheckTests
         Assert.Equal({"Invalide Location: Invalid Location."}, Database.Answer(Sub() Database.Enter(CheckIn.txtPartNumber, "SN4001")))
         Database.Close(CheckIn)
         Database.Close(Database.Open(Of frmCount)(Menu.btnCount))
+        Dim Count As frmCount = Database.Open(Of frmCount)(Menu.btnCount)
+        Database.Open(Of frmCount)(Menu.btnCount)
+        Menu.btnMainMenu.PerformClick()
+        Assert.True(Count.IsDisposed)
     End Sub
 
     <Fact>

@@ -146,10 +146,18 @@ Public Class Database
     End Function
 
     ''' <summary>
-    ''' Leaves a screen as the user does: it is deactivated, which stops its reader, and closed.
+    ''' Takes the focus from a screen, as the window manager does when another window comes to the
+    ''' front: it is deactivated, which stops its reader.
+    ''' </summary>
+    Public Shared Sub Leave(ByVal Screen As Form)
+        GetType(Form).GetMethod("OnDeactivate", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Screen, New Object() {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Leaves a screen as the user does: it is deactivated and closed.
     ''' </summary>
     Public Shared Sub Close(ByVal Screen As Form)
-        GetType(Form).GetMethod("OnDeactivate", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Screen, New Object() {EventArgs.Empty})
+        Leave(Screen)
         Screen.Dispose()
     End Sub
 

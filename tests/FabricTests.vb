@@ -24,6 +24,11 @@ Public Class FabricTests
         Assert.Equal("R-01", Database.Bin(101))
         Assert.Equal({"Error: Unable to Check Out Fabric. Reason: Roll Already Checked Out."}, Database.Answer(Sub() Database.Enter(CheckOut.txtSN, "FR101")))
         Assert.Equal({"Error: Unable to Check Out Fabric. Reason: Roll Not Found."}, Database.Answer(Sub() Database.Enter(CheckOut.txtSN, "FR109")))
+        Database.Sql("UPDATE PartSN SET ScheduleID=NULL WHERE ID=101")
+        Assert.Empty(Database.Answer(Sub() Database.Enter(CheckOut.txtLocation, "R-02")))
+        Assert.Empty(Database.Answer(Sub() Database.Enter(CheckOut.txtSN, "FR101")))
+        Assert.Equal("S500", Database.Sql("SELECT ScheduleID FROM PartSN WHERE ID=101"))
+        Assert.Equal("R-02", Database.Bin(101))
         Database.Enter(CheckOut.txtLocation, "LOM-01")
         Assert.Equal({"Invalide Location: Invalid Location."}, Database.Answer(Sub() Database.Enter(CheckOut.txtSN, "FR109")))
         Database.Close(CheckOut)
@@ -76,6 +81,9 @@ Public Class FabricTests
         Assert.Equal("FAB100", Rolls.Rows(0)("Item"))
         Database.Scan("FR102")
         Assert.Equal(40.0, CType(Lookup.dgParts.DataSource, DataTable).Rows(0)("Qty"))
-        Database.Close(Lookup)
+        Database.Leave(Lookup)
+        Database.Leave(Database.Open(Of frmFabricLookup)(Menu.btnLookup))
+        Menu.btnMainMenu.PerformClick()
+        Assert.True(Lookup.IsDisposed)
     End Sub
 End Class

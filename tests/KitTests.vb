@@ -33,6 +33,13 @@ Public Class KitTests
         Database.Scan("KLOT1")
         Database.Scan("K101")
         Assert.Equal("AT", Item("K101", "STATUS_ID"))
+        Assert.Equal({"Invalid Info: You must enter Part Number, Location, & Status."}, Database.Answer(Sub() CheckIn.btnCheckIn.PerformClick()))
+        Database.Leave(CheckIn)
+        Database.Activate(CheckIn)
+        Database.Scan("KSTCI")
+        Database.Scan("KLOWH")
+        Database.Scan("K101")
+        Assert.Equal("WH", Item("K101", "LOC_ID"))
         Assert.Equal({"Invalid BC: Invalid Barcode Scanned."}, Database.Answer(Sub() Database.Scan("K999")))
         Database.Close(CheckIn)
     End Sub
@@ -53,7 +60,15 @@ Public Class KitTests
 
     <Fact>
     Public Sub InventoryCountsAndRemoveTakesACountBack()
-        Dim Inventory As frmKitInventory = Database.Open(Of frmKitInventory)(Menu.btnInventory)
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Dim Inventory As frmKitInventory
+        Try
+            Inventory = Database.Open(Of frmKitInventory)(Menu.btnInventory)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+        Assert.Equal(Today, Inventory.dtDate.Value)
         Database.Scan("KLOWH")
         Database.Scan("K100")
         Database.Enter(Inventory.txtPartNumber, "c200")
@@ -62,6 +77,7 @@ Public Class KitTests
         Dim Remove As frmKitInventoryRemove = Database.Activate(Application.OpenForms.OfType(Of frmKitInventoryRemove).Last())
         Remove.txtKit.Text = "K101"
         Assert.Equal({"Error: Unable to Remove Carton/Kit. Reason: Count Not Found."}, Database.Answer(Sub() Remove.btnProcessKit.PerformClick()))
+        Assert.Equal({"Invalid BC: Invalid Barcode Scanned."}, Database.Answer(Sub() Database.Scan("K999")))
         Database.Scan("K100")
         Assert.Equal(1L, Database.Sql("SELECT COUNT(*) FROM KIT_COUNTS"))
         Assert.False(Remove.Visible)
@@ -111,6 +127,20 @@ Public Class KitTests
         Prep.txtKit.Text = "C200"
         Assert.Equal({"Invalid Info: Invalid Kit Number."}, Database.Answer(Sub() Prep.btnPrep.PerformClick()))
         Database.Close(Prep)
+    End Sub
+
+    <Fact>
+    Public Sub ScreensShowThatTheDatabaseIsOutOfReach()
+        Dim Server As String = frmMainMenu.ConnectionString
+        frmMainMenu.ConnectionString = "Data Source=127.0.0.1,1;Connect Timeout=2;User ID=test;Password=test;Encrypt=False"
+        Try
+            For Each Screen As Form In {New frmKitCheckIn, New frmKitCheckOut, New frmKitInventory, New frmKitStatusUpdate, New frmKitPrep}
+                Assert.NotEmpty(Database.Answer(Sub() Screen.Show()))
+                Screen.Dispose()
+            Next
+        Finally
+            frmMainMenu.ConnectionString = Server
+        End Try
     End Sub
 
     <Fact>

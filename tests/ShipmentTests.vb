@@ -69,6 +69,9 @@ Public Class ShipmentTests
         Lookup.btnLookup.PerformClick()
         Rolls = Lookup.dgParts.DataSource
         Assert.Equal("FAB201", Rolls.Rows(0)("Item"))
+        Lookup.txtSN.Text = "S"
+        Database.Enter(Lookup.txtItem, "FAB100")
+        Assert.Equal(4, CType(Lookup.dgParts.DataSource, DataTable).Rows.Count)
         Load.Dispose()
         Lookup.Dispose()
     End Sub

@@ -26,6 +26,16 @@ Namespace MC3100ScannerApp
             Return True
         End Function
 
+        ''' <summary>
+        ''' Releases the reader, as a screen does with the one it made before.
+        ''' </summary>
+        Public Sub TermReader()
+            If Not myReader Is Nothing Then
+                myReader.Dispose()
+                myReader = Nothing
+            End If
+        End Sub
+
         Public Sub AttachReadNotify(ByVal ReadNotifyHandler As EventHandler)
             myReadNotifyHandler = ReadNotifyHandler
             AddHandler myReader.ReadNotify, myReadNotifyHandler

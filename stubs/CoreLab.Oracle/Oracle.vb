@@ -1,7 +1,7 @@
 ' Stand-in for the CoreLab Oracle client, which can't be had here (nor an Oracle server). It hands
 ' each call on to System.Data.SqlClient with the same connection string, so the kit tables live in
 ' the program's one database; SQL errors come back as OracleException. Statements commit as they
-' run, so Commit has nothing left to do.
+' run, so Commit has nothing left to do but refuse a connection that is not open.
 Imports System.Data.Common
 
 Namespace CoreLab.Oracle
@@ -34,6 +34,7 @@ Namespace CoreLab.Oracle
         End Sub
 
         Public Sub Commit()
+            If Inner.State <> ConnectionState.Open Then Throw New InvalidOperationException("The connection is not open.")
         End Sub
 
         Public Sub Close()
