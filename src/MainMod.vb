@@ -491,9 +491,9 @@ Module MainMod
             cm.Connection = cn
             cm.CommandText = "SELECT KIT_TYPE FROM KIT_ITEMS WHERE ITEM_NO=@ITEM_NO"
             cm.Parameters.Add(Param("@ITEM_NO", SqlDbType.VarChar, Number))
-            Dim Type As Object = cm.ExecuteScalar()
+            Dim Found As Object = cm.ExecuteScalar()
             cn.Commit()
-            Return UCase(CStr(If(Type, "")))
+            Return UCase(CStr(If(Found, "")))
         Catch ex As OracleException
             Return ""
         Finally

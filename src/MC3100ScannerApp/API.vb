@@ -27,7 +27,8 @@ Namespace MC3100ScannerApp
         End Function
 
         ''' <summary>
-        ''' Releases the reader, as a screen does with the one it made before.
+        ''' Releases the reader; a screen does so with the API of its last activation before it makes
+        ''' a new one.
         ''' </summary>
         Public Sub TermReader()
             If Not myReader Is Nothing Then
