@@ -68,9 +68,9 @@ Public Class frmDeleteSNFromTrailer
         ' DoFunctions reads the value from txtSN, so scanned text must be copied here first.
         txtSN.Text = BC
         'Do the Function for the bar-code entered.
-        If txtSN.text <> "" then
+        If txtSN.Text <> "" Then
             Call DoFunctions()
-        End if
+        End If
     End Sub
 
     Private Sub btnBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
@@ -84,7 +84,7 @@ Public Class frmDeleteSNFromTrailer
         Dim Line As String
         Dim ValidSN As Boolean = False
         Dim SN As String = "", SKU As String = "", WO As String = ""
-        If txtsn.text = "" Then Exit Sub
+        If txtSN.Text = "" Then Exit Sub
         Try
             sqlConnect.ConnectionString = frmMainMenu.ConnectionString
             sqlConnect.Open()
@@ -92,8 +92,8 @@ Public Class frmDeleteSNFromTrailer
             sqlCommand.Connection = sqlConnect
             ' A leading digit marks a work-order serial; anything else is looked up in the manual
             ' serial list.
-            If IsNumeric(mid(txtSN.Text, 1, 1)) Then
-                SN = txtSN.text
+            If IsNumeric(Mid(txtSN.Text, 1, 1)) Then
+                SN = txtSN.Text
                 WO = Mid(SN, 1, 7)
                 Line = Mid(SN, 8, 3)
                 ' A serial shorter than eight characters leaves Line empty, which is not numeric,

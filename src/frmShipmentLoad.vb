@@ -178,9 +178,9 @@ Public Class frmShipmentLoad
 
 	Private Sub LoadPart(ByVal SN As String)
 		Dim RollOrderID As String, RollItemID As String, RollQty As Double, RollDesc As String, i As Long
-		Dim Add As Boolean = FALSE, Ans As DialogResult
+		Dim Add As Boolean = False, Ans As DialogResult
 
-		Dim GoodPart As Boolean = FALSE, responsevar As Boolean = True
+		Dim GoodPart As Boolean = False, responsevar As Boolean = True
 		Dim PLEntryID As String = ""
 
 		Me.DisableScanner()
@@ -340,7 +340,7 @@ Public Class frmShipmentLoad
 				txtOrder.Text = ""
 				txtOrder.Focus()
 			Else
-				Dim i As Long, Complete As Boolean = TRUE
+				Dim i As Long, Complete As Boolean = True
 
 				System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 				' The shipment is complete only when no row has an ordered quantity greater than
