@@ -26,7 +26,7 @@ Public Class ListItem2
             Return CType(_key, Integer)
         End Get
         Set(ByVal Value As Integer)
-            _key = CType(Value, Integer)
+            _key = Value
         End Set
     End Property
 
@@ -36,7 +36,7 @@ Public Class ListItem2
             Return CType(_name, String)
         End Get
         Set(ByVal Value As String)
-            _name = CType(Value, String)
+            _name = Value
         End Set
     End Property
 
@@ -45,7 +45,7 @@ Public Class ListItem2
             Return CType(_value, String)
         End Get
         Set(ByVal Value As String)
-            _value = CType(Value, String)
+            _value = Value
         End Set
     End Property
 End Class

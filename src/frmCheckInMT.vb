@@ -51,7 +51,7 @@ Public Class frmCheckInMT
             Dim myReaderData As Symbol.Barcode.ReaderData = myScanSampleAPI.Reader.GetNextReaderData
             Select Case myReaderData.Result
                 Case Symbol.Results.SUCCESS
-                    ProcessBC(CType(myReaderData.Text, String))
+                    ProcessBC(myReaderData.Text)
                 Case Symbol.Results.CANCELED
                 ' error reading will be thrown when stopRead is called - however this should not display an error message as it
                 ' is handled in the form.deactivate 
@@ -196,7 +196,7 @@ Public Class frmCheckInMT
             MessageBox.Show("You must enter a Workstation, SN, and Check Out Qty.", "Invalid Info")
         Else
             ' The workstation ID and name come back from the ListItem stored by LoadWorkstations.
-            Dim response As String = MainMod.CheckInMT(txtSN.Text, txtPartID.Text, txtMasterTicketQty.Text, txtCheckInQty.Text, CLng(MainMod.GetValue(CType(cmbWorkstation.SelectedItem, ListItem).ID.ToString)), CType(cmbWorkstation.SelectedItem, ListItem).Name.ToString)
+            Dim response As String = MainMod.CheckInMT(txtSN.Text, txtPartID.Text, txtMasterTicketQty.Text, txtCheckInQty.Text, CLng(MainMod.GetValue(CType(cmbWorkstation.SelectedItem, ListItem).ID)), CType(cmbWorkstation.SelectedItem, ListItem).Name)
             If response <> "" Then
                 MessageBox.Show("Unable to Check In Master Ticket. Reason: " & response, "Error")
             End If

@@ -187,7 +187,7 @@ Public Class frmCheckOutMT
         ' The hidden txtPartID is filled only by a successful lookup, so this also requires a
         ' valid scan.
         If Not txtSN.Text = "" And Not txtPartID.Text = "" And Not txtMasterTicketQty.Text = "" And Not txtCheckOutQty.Text = "" And Not cmbWorkstation.SelectedIndex < 0 Then
-            Dim result As String = CheckOutMT(txtSN.Text, txtPartID.Text, txtMasterTicketQty.Text, txtCheckOutQty.Text, CLng(GetValue(DirectCast(cmbWorkstation.SelectedItem, ListItem).ID.ToString())), DirectCast(cmbWorkstation.SelectedItem, ListItem).Name.ToString())
+            Dim result As String = CheckOutMT(txtSN.Text, txtPartID.Text, txtMasterTicketQty.Text, txtCheckOutQty.Text, CLng(GetValue(DirectCast(cmbWorkstation.SelectedItem, ListItem).ID)), DirectCast(cmbWorkstation.SelectedItem, ListItem).Name)
             If Not result = "" Then
                 MessageBox.Show("Unable to Check Out Master Ticket. Reason: " & result, "Error")
             End If

@@ -172,7 +172,7 @@ Public Class frmCountMT
                 '
             ElseIf Strings.Left(BC, 2) = frmMainMenu.LOCATION_HEADER Then
                 '
-                txtLocation.Text = (Strings.Right(BC, Len(BC) - 2))
+                txtLocation.Text = Strings.Right(BC, Len(BC) - 2)
                 '
                 If txtLocation.Text <> "" And txtSN.Text <> "" Then
                     txtMasterTicketQty.Focus()

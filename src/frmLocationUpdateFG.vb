@@ -140,7 +140,7 @@ Public Class frmLocationUpdateFG
         ' message below.
         If txtSN.Text <> "" And txtLocation.Text <> "" And cmbReason.SelectedIndex >= 0 Then
             If ValidLocation(txtLocation.Text, "FG") Then
-                Dim Results As String = UpdateLocationFG(txtSN.Text, txtLocation.Text, CLng(GetValue(CType(cmbReason.SelectedItem, ListItem).ID.ToString())))
+                Dim Results As String = UpdateLocationFG(txtSN.Text, txtLocation.Text, CLng(GetValue(CType(cmbReason.SelectedItem, ListItem).ID)))
 
                 If Results <> "" Then
                     MessageBox.Show("Unable to Update Location. Reason: " & Results, "Error")

@@ -163,7 +163,7 @@ Public Class frmLocationUpdateMT
    Private Sub DoFunction()
       If txtSN.Text <> "" And txtLocation.Text <> "" And cmbReason.SelectedIndex >= 0 Then
          If ValidLocation(txtLocation.Text, "MT") Then
-            Dim errorMessage As String = UpdateLocationMT(txtSN.Text, txtLocation.Text, CLng(GetValue(CType(cmbReason.SelectedItem, ListItem).ID.ToString)))
+            Dim errorMessage As String = UpdateLocationMT(txtSN.Text, txtLocation.Text, CLng(GetValue(CType(cmbReason.SelectedItem, ListItem).ID)))
             If errorMessage <> "" Then
                MessageBox.Show("Unable to Update Location. Reason: " + errorMessage, "Error")
             End If

@@ -181,7 +181,7 @@ Public Class frmQuantityUpdateMT
         ' txtPartID is hidden and only filled by a successful lookup, so an update needs a found
         ' ticket.
         If txtSN.Text <> "" And txtPartID.Text <> "" And txtMasterTicketQty.Text <> "" And txtNewQty.Text <> "" And cmbReason.SelectedIndex >= 0 Then
-            Dim MT As String = UpdateQuantityMT(txtSN.Text, txtPartID.Text, txtMasterTicketQty.Text, txtNewQty.Text, CLng(GetValue(CType(cmbReason.SelectedItem, ListItem).ID.ToString)))
+            Dim MT As String = UpdateQuantityMT(txtSN.Text, txtPartID.Text, txtMasterTicketQty.Text, txtNewQty.Text, CLng(GetValue(CType(cmbReason.SelectedItem, ListItem).ID)))
             ' An empty return means success. The form is cleared either way.
             If MT <> "" Then
                 MessageBox.Show("Unable to Check Out Master Ticket. Reason: " & MT, "Error")

@@ -209,7 +209,7 @@ Public Class frmShipmentLoad
 					' Column 3 holds the scanned quantity and column 2 the ordered quantity. For
 					' example, 60 scanned plus a 50 roll gives 110, which is over 100 ordered, so
 					' the user is asked first.
-					If (MainMod.GetValue(dt.Rows(i).Item(3))) + RollQty > (MainMod.GetValue(dt.Rows(i).Item(2))) Then
+					If MainMod.GetValue(dt.Rows(i).Item(3)) + RollQty > MainMod.GetValue(dt.Rows(i).Item(2)) Then
 
 						Ans = MessageBox.Show("This Roll will exceed the Order Qty Remaining Balance, do you still want to add the roll?", "Qty Over", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                         If Ans = Windows.Forms.DialogResult.Yes Then
@@ -246,7 +246,7 @@ Public Class frmShipmentLoad
 						If Ans = Windows.Forms.DialogResult.Yes Then
 							Add = True ' if it is on the picklist, set add = true so we know we can add it to the order, as we have found an item ID match
 
-                            If (MainMod.GetValue(dt.Rows(i).Item(3))) + RollQty > (MainMod.GetValue(dt.Rows(i).Item(2))) Then
+                            If MainMod.GetValue(dt.Rows(i).Item(3)) + RollQty > MainMod.GetValue(dt.Rows(i).Item(2)) Then
 
                                 Ans = MessageBox.Show("This Roll will exceed the Order Qty Remaining Balance, do you still want to add the roll?", "Qty Over", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                                 If Ans = Windows.Forms.DialogResult.Yes Then

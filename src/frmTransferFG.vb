@@ -166,7 +166,7 @@ Public Class frmTransferFG
                 For i = 0 To dt.Rows.Count - 1
                     ' The transfer counts as complete only when every line's open quantity is
                     ' exactly zero.
-                    If CLng((dt.Rows(i).Item(1)).ToString) <> 0 Then
+                    If CLng(dt.Rows(i).Item(1).ToString) <> 0 Then
                         TransferComplete = False
                     End If
                 Next i
@@ -223,8 +223,8 @@ Public Class frmTransferFG
                 If myReader.Read = True Then 'SN is valid
                     res = True
                     PartID = CLng(myReader.Item("PartID"))
-                    Shipped = CBool((myReader.Item("Shipped")))
-                    ShipmentID = CLng((myReader.Item("ShipmentID")))
+                    Shipped = CBool(myReader.Item("Shipped"))
+                    ShipmentID = CLng(myReader.Item("ShipmentID"))
                     Deleted = CBool(myReader.Item("Deleted"))
                     If myReader.Item("ScannedDate") IsNot System.DBNull.Value Then
                         Scanned = True
@@ -232,7 +232,7 @@ Public Class frmTransferFG
                         Scanned = False
                     End If
                     'set var to SN from DB with 0's instead of O's
-                    ID = (myReader.Item("ID"))
+                    ID = myReader.Item("ID")
                 End If
                 myReader.Close()
 
@@ -246,10 +246,10 @@ Public Class frmTransferFG
                     myReader = myCMD.ExecuteReader()
                     qty = 0
                     While myReader.Read()
-                        qty = qty + GetValue((CStr(myReader.Item("Qty"))))
+                        qty = qty + GetValue(CStr(myReader.Item("Qty")))
                         ' When several rows exist, the reversal uses the TranID of the last row
                         ' read.
-                        TranID = CLng((myReader.Item("TranID"))) ' get the TranID so they can delete it, if they choose.
+                        TranID = CLng(myReader.Item("TranID")) ' get the TranID so they can delete it, if they choose.
                     End While
                     If qty <> 0 Then
                         counted = True
@@ -431,7 +431,7 @@ Public Class frmTransferFG
 
         ' Guards against a current row outside the table, for example when no transfer is loaded.
         If currRow >= 0 AndAlso currRow < dt.Rows.Count Then
-            PartNumber = (dt.Rows(currRow).Item(2)).ToString
+            PartNumber = dt.Rows(currRow).Item(2).ToString
             Lookup.txtPartNumber.Text = PartNumber
             Call Lookup.FindPart()
         End If

@@ -161,7 +161,7 @@ Partial Public Class frmTransferMT
                 For ii As Long = 0 To dt.Rows.Count - 1
                     ' The transfer is complete only when every row's column 1 is zero. Any nonzero
                     ' value, even a negative one, counts as outstanding.
-                    If CLng((dt.Rows(ii)(1)).ToString) <> 0 Then 'Check if the qty transfered is outstanding
+                    If CLng(dt.Rows(ii)(1).ToString) <> 0 Then 'Check if the qty transfered is outstanding
                         Complete = False 'found some outstanding count
                     End If
                 Next
