@@ -140,7 +140,6 @@ Public Class frmAddSNToTrailer
     End Sub
 
     Private Sub DoFunctions()
-        Dim DResult = Windows.Forms.DialogResult.Yes
         Dim tmpstring As String = ""
         Dim ValidSN As Boolean = False
         Dim tmpcmd As New SqlClient.SqlCommand

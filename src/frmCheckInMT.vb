@@ -85,7 +85,6 @@ Public Class frmCheckInMT
     Private Sub ProcessBC(ByVal BC As String)
         Dim vBC As String
         Dim TBC As String
-        Dim X As Integer = 0
         ' Input of 2 characters or fewer is rejected, even if it is exactly the header.
         If Len(BC) > 2 Then
 
@@ -125,7 +124,6 @@ Public Class frmCheckInMT
 
             Dim myData As SqlDataReader
             myData = MyCommand.ExecuteReader()
-            Dim i As Integer = 0
             While myData.Read
                 cmbWorkstation.Items.Add(New ListItem(CStr(myData.Item("ID")), CStr(myData.Item("Name"))))
             End While
@@ -143,7 +141,6 @@ Public Class frmCheckInMT
         Dim myConnection As New SqlConnection
         Dim myCommand As New SqlCommand
         Dim myData As SqlDataReader
-        Dim Response As String = ""
         Dim strRecordString As String = ""
         Dim strSQL As String = ""
         Dim Qty As String = ""

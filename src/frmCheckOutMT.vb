@@ -139,7 +139,6 @@ Public Class frmCheckOutMT
         Dim myConnection As New SqlConnection
         Dim myReader As SqlDataReader
         Dim SQL As String = ""
-        Dim SQL2 As String = ""
         Dim PartID As String = ""
         Dim Qty As String = ""
 

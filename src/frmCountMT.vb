@@ -35,10 +35,9 @@ Public Class frmCountMT
 
         If frmMainMenu.SCANNERLIVE Then
             If InvokeRequired Then
-                Dim data As Object() = {Sender, e}
                 ' Invoke re-enters this same handler on the UI thread with the original sender and
                 ' args, so the Else branch below only ever runs on the form's thread.
-                Invoke(myReadNotifyHandler, data)
+                Invoke(myReadNotifyHandler, New Object() {Sender, e})
             Else
                 'Get reader data
                 Dim myReaderData As Symbol.Barcode.ReaderData
@@ -91,7 +90,6 @@ Public Class frmCountMT
         Dim cmd As New SqlClient.SqlCommand
         Dim dr As SqlClient.SqlDataReader
         Dim MyString As String = ""
-        Dim TicketID As String = ""
         Dim PartID As String = ""
         Dim IsFabric As Boolean = False
         Dim Qty As String = ""

@@ -77,7 +77,6 @@ Public Class frmDeleteSNFromTrailer
         Me.Hide()
     End Sub
     Private Sub DoFunctions()
-        Dim cmdSQL As String = "", Result As DialogResult = MsgBoxResult.Yes
         Dim sqlConnect As New SqlClient.SqlConnection()
         Dim sqlCommand As New SqlClient.SqlCommand()
         Dim sqlReader As SqlClient.SqlDataReader
@@ -158,8 +157,7 @@ Public Class frmDeleteSNFromTrailer
 
             If ValidSN Then
                 ' No other filter applies, so every trailer row with this barcode is removed.
-                cmdSQL = "DELETE FROM MAS_JALLANIX.dbo.ScannerTrailerData WHERE BC=@SerialNumber "
-                sqlCommand.CommandText = cmdSQL
+                sqlCommand.CommandText = "DELETE FROM MAS_JALLANIX.dbo.ScannerTrailerData WHERE BC=@SerialNumber "
                 sqlCommand.ExecuteNonQuery()
                 Call ClearForm()
 

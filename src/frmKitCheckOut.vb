@@ -4,28 +4,23 @@ Public Class frmKitCheckOut
 
     Public Sub EnableScanner()
         Barcode1.EnableScanner = True
-        Return
     End Sub
 
     Public Sub DisableScanner()
         Barcode1.EnableScanner = False
-        Return
     End Sub
 
     Private Sub ClearForm()
         txtCartonKit.Text = ""
         txtCartonKit.Focus()
-        Return
     End Sub
 
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
         Me.Hide()
-        Return
     End Sub
 
     Private Sub frmKitCheckOut_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         EnableScanner()
-        Return
     End Sub
 
     ''' <summary>
@@ -33,7 +28,6 @@ Public Class frmKitCheckOut
     ''' </summary>
     Private Sub frmCheckIn_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
         DisableScanner()
-        Return
     End Sub
 
     Private Sub frmCheckIn_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -46,7 +40,6 @@ Public Class frmKitCheckOut
         LoadStatus()
         cmbStatusID.Text = "CO"
         cmbStatus.SelectedIndex = cmbStatusID.SelectedIndex
-        Return
     End Sub
 
     Private Sub LoadLocations()
@@ -72,7 +65,6 @@ Public Class frmKitCheckOut
         Finally
             sql.Close()
         End Try
-        Return
     End Sub
 
     Private Sub LoadStatus()
@@ -96,7 +88,6 @@ Public Class frmKitCheckOut
         Finally
             sql.Close()
         End Try
-        Return
     End Sub
 
     Private Sub Scan(ByVal sender As System.Object, ByVal readerData As Symbol.Barcode.ReaderData) Handles Barcode1.OnRead
@@ -105,7 +96,6 @@ Public Class frmKitCheckOut
         Else
             MessageBox.Show("Error with BC Read: " & readerData.Result.ToString, "BC Error")
         End If
-        Return
     End Sub
 
     Private Sub ProcessBC(ByVal BC As String)
@@ -135,13 +125,10 @@ Public Class frmKitCheckOut
             MessageBox.Show("Invalid Barcodes Scanned.", "Invalid BC")
         End If
         Barcode1.EnableScanner = True
-        Return
     End Sub
 
     Private Sub CallCheckIn()
-        Dim res As New DialogResult
         Dim ErrMsg As String
-        res = DialogResult.Yes
         If txtPallet.Text = "" Then
             ' An empty pallet defaults to "P" plus the current user, so the pallet check below
             ' never fails after this line.
@@ -168,12 +155,10 @@ Public Class frmKitCheckOut
         Else
             MessageBox.Show("You must enter Pallet, Kit/Carton Number, Location, & Status.", "Invalid Info")
         End If
-        Return
     End Sub
 
     Private Sub btnCheckIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCheckIn.Click
         Call CallCheckIn()
-        Return
     End Sub
 
 End Class

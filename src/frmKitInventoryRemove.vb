@@ -85,9 +85,8 @@ Public Class frmKitInventoryRemove
             ' as scans.
             If ValidKitNumber(txtKit.Text.ToUpper) Or ValidCartonNumber(txtKit.Text.ToUpper) Then
                 'send to the server
-                Dim Result As String = ""
                 ' dtDate is hidden, so the user cannot change the date sent.
-                Result = CountKitCartonRemove(dtDate.Value, txtKit.Text.ToUpper)
+                Dim Result As String = CountKitCartonRemove(dtDate.Value, txtKit.Text.ToUpper)
                 ' An empty result means success and the form hides; any other text is the reason
                 ' for refusal.
                 If Not Result = "" Then

@@ -132,7 +132,6 @@ Public Class frmLocationUpdate
 
     Private Sub DoFunctions()
 
-        Dim FormResult As DialogResult = DialogResult.Yes
         Dim SQL As String = ""
         Dim IsError As Boolean = True
 
@@ -246,7 +245,6 @@ Public Class frmLocationUpdate
                         CMD.CommandText = SQL
                         CMD.ExecuteNonQuery()
 
-                        SQL = ""
                         ClearForm()
 
                     Else

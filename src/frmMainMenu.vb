@@ -63,16 +63,11 @@ Public Class frmMainMenu
         Dim ConfigFile As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) + "\" + "config.txt"
         Try
             If System.IO.File.Exists(ConfigFile) Then
-                Dim input As String
-                Dim SR As System.IO.StreamReader = New System.IO.StreamReader(ConfigFile)
-                Using SR
+                Using SR As New System.IO.StreamReader(ConfigFile)
                     ' If the file has fewer lines, ReadLine returns Nothing and that value is
                     ' stored as it is.
-                    input = SR.ReadLine
-                    ConnectionString = input
-                    input = SR.ReadLine
-                    ScannerID = input
-                    SR.Close()
+                    ConnectionString = SR.ReadLine
+                    ScannerID = SR.ReadLine
                 End Using
             Else
                 MsgBox("File not found: " + ConfigFile, MsgBoxStyle.Critical, "App Shutdown")

@@ -135,8 +135,7 @@ Public Class frmQuantityUpdateMT
         Dim LocationCMD As String = ""
         Dim PartID As String = ""
 
-        Dim MasterTicketQty As String
-        MasterTicketQty = ""
+        Dim MasterTicketQty As String = ""
         Try
             CON.ConnectionString = frmMainMenu.ConnectionString
             CON.Open()

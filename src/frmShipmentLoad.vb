@@ -8,7 +8,6 @@ Public Class frmShipmentLoad
 	Dim Lookup As frmLookup2
 
     Private ScannerEnabled As Boolean = False
-	Dim tmpResult As System.Windows.Forms.DialogResult
 
 	Public Sub New()
 		MyBase.New()
@@ -285,8 +284,7 @@ Public Class frmShipmentLoad
 				MessageBox.Show("This SKU cannot be found on this Order.", "SKU Not On Order", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
 			End If
 		ElseIf MainMod.GetValue(RollOrderID) = OrderID Then
-			Dim RemoveAns As DialogResult = Windows.Forms.DialogResult.Yes
-			RemoveAns = MessageBox.Show("This Roll was previously scanned for this Order, do you want to remove it?", "Remove Roll From Order", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+			Dim RemoveAns As DialogResult = MessageBox.Show("This Roll was previously scanned for this Order, do you want to remove it?", "Remove Roll From Order", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
 			If RemoveAns = Windows.Forms.DialogResult.Yes Then
 				System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 				MainMod.RemoveRollFromShipment(SN)

@@ -1,7 +1,6 @@
 Imports Symbol.Barcode
 Imports System.Data
 Imports System.Data.SqlClient
-Imports Symbol.StandardForms
 
 Public Class frmTransferFGIn
 
@@ -155,7 +154,6 @@ Public Class frmTransferFGIn
         Else
             MessageBox.Show("No Transfer Found.")
         End If
-        Exit Sub
     End Sub
 
     Private Sub DoFunctions()
@@ -267,7 +265,6 @@ Public Class frmTransferFGIn
                             LoadTransfer(txtTransferID2.Text)
                         End If
                         txtSN.Text = ""
-                        Exit Sub
                     ElseIf Deleted = True Then
                         result = MessageBox.Show("This Serial Number was deleted, do you want to use it anyway?", "SN Problem", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                         If result = DialogResult.Yes Then
@@ -343,15 +340,13 @@ Public Class frmTransferFGIn
                             LoadTransfer(txtTransferID2.Text)
                         End If
                     End If
-                    Exit Sub
                 Else
                     MessageBox.Show("Invalid SN Entered.", "Invalid SN")
                     txtSN.Text = ""
-                    Exit Sub
                 End If
             Catch exc As Exception
                 ' The full exception is shown, and Finally still closes the connection on every
-                ' path, including the Exit Sub lines.
+                ' path.
                 MessageBox.Show(exc.ToString)
             Finally
                 sqlConn.Close()

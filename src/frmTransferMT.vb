@@ -184,12 +184,10 @@ Partial Public Class frmTransferMT
         Dim PartID As Long
         Dim deleted As Boolean = False
         Dim answer As DialogResult = DialogResult.Yes
-        Dim PartDesc As String = ""
         Dim Qty As Double
         Dim TransferItemID As Long
         Dim Found As Boolean = False
         Dim enabled As Boolean = False
-        Dim PartInWrongLoc As Boolean = False
 
         Dim cmd As New SqlClient.SqlCommand
         Dim cn As New SqlClient.SqlConnection
@@ -273,8 +271,6 @@ Partial Public Class frmTransferMT
             Finally
                 cn.Close()
             End Try
-        Else
-
         End If
     End Sub
     Private Sub DoFunction()
