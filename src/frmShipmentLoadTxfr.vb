@@ -213,27 +213,27 @@ Public Class frmShipmentLoadTxfr
         If txtSN.Text <> "" And txtLoadID2.Text <> "" And txtTransferID2.Text <> "" Then
             Dim x As Integer
             Dim blnFound As Boolean = False
-            Dim ItemNum As String = ""
+            Dim StopNum As String = ""
             Dim ddr As SqlDataReader
             Dim SQL As String = ""
             Dim Msg As System.Windows.Forms.DialogResult = Windows.Forms.DialogResult.Yes
             Dim result As DialogResult
             Dim shippedFlag As Boolean = False
             Dim deletedFlag As Boolean = False
-            Dim tmpLoadItemIDLo As Long = 0
+            Dim LoadItemID As Long = 0
             Dim PartID As Long = 0
-            Dim Complete As Boolean = False
+            Dim LoadQtyNeeded As Boolean = False
             Dim ScannedDateFlag As Boolean = False
-            Dim Ship As Boolean = False
+            Dim SNFound As Boolean = False
             Dim ShipmentID As Long = 0
             Dim SN As String = ""
             Dim RightTransfer As Boolean = False
             Dim TransferQtyNeeded As Boolean = False
             Dim TransferItemID As String = ""
             Dim FirstStop As Boolean = True
-            Dim CurrentItem As String = ""
-            Dim LocPicture As String = ""
-            Dim LocBO As String = ""
+            Dim PreviousStop As String = ""
+            Dim LocFrom As String = ""
+            Dim LocTo As String = ""
 
             Dim cn As New SqlClient.SqlConnection
             Dim cm As New SqlClient.SqlCommand
@@ -259,7 +259,7 @@ Public Class frmShipmentLoadTxfr
                 ddr = cm.ExecuteReader
 
                 If ddr.Read Then
-                    Ship = True
+                    SNFound = True
                     PartID = ddr.Item("PartID")
                     shippedFlag = ddr.Item("Shipped")
                     ShipmentID = ddr.Item("ShipmentID")
@@ -269,7 +269,7 @@ Public Class frmShipmentLoadTxfr
                 End If
                 ddr.Close()
 
-                If Ship = True Then
+                If SNFound = True Then
 
                     'Get TxfrItemsID
                     SQL = "SELECT TransferItems.TransferQty,TransferItems.TransferQty-TransferItems.ShippedQty-ISNULL(Scans.ScanQty,0) AS QtyNeeded,"
@@ -296,8 +296,8 @@ Public Class frmShipmentLoadTxfr
                         RightTransfer = True
                         TransferItemID = ddr.Item("TransferItemsID")
                         If ddr.Item("QtyNeeded") > 0 Then TransferQtyNeeded = True
-                        LocPicture = ddr.Item("LocationFromID")
-                        LocBO = ddr.Item("LocationToID")
+                        LocFrom = ddr.Item("LocationFromID")
+                        LocTo = ddr.Item("LocationToID")
                     End If
                     ddr.Close()
 
@@ -349,7 +349,7 @@ Public Class frmShipmentLoadTxfr
                             cm.ExecuteNonQuery()
 
                             'Write increase in scan qty
-                            UpdatePartQtyShort(PartID, LocPicture, "Ship Load Transfer", ShipmentID, 0, -1, 0)
+                            UpdatePartQtyShort(PartID, LocFrom, "Ship Load Transfer", ShipmentID, 0, -1, 0)
 
                             SQL = "INSERT INTO ScanDataLog (PartType,TranType,TranDate,LocationID,TranID,SN,PartID,QtyOrig,QtyNew,Qty,LocOrig,LocNew,ScannerID,TxfrLoaded,EnteredBy,EnteredDate,EditedBy,EditedDate) "
                             SQL += " VALUES (@PartType,@TranType,GETDATE(),@LocationID,@TranID,@SN,@PartID,@QtyOrig,@QtyNew,@Qty,@LocOrig,@LocNew,@ScannerID,0,@EnteredBy,GETDATE(),@EnteredBy,GETDATE());"
@@ -369,11 +369,11 @@ Public Class frmShipmentLoadTxfr
                             ' At the sending location, a +1 TX row offsets the -1 written when the
                             ' piece was added. The piece then stops counting toward ScanQty, and
                             ' QtyNeeded rises by 1 again.
-                            cm.Parameters("@LocationID").Value = LocPicture
+                            cm.Parameters("@LocationID").Value = LocFrom
                             cm.ExecuteNonQuery()
 
                             'Write increase in scan qty
-                            UpdatePartQtyShort(PartID, LocBO, "Ship Load Transfer", ShipmentID, 0, -1, 0)
+                            UpdatePartQtyShort(PartID, LocTo, "Ship Load Transfer", ShipmentID, 0, -1, 0)
 
                             SQL = "INSERT INTO ScanDataLog (PartType,TranType,TranDate,LocationID,TranID,SN,PartID,QtyOrig,QtyNew,Qty,LocOrig,LocNew,ScannerID,TxfrLoaded,EnteredBy,EnteredDate,EditedBy,EditedDate) "
                             SQL += " VALUES (@PartType,@TranType,GETDATE(),@LocationID,@TranID,@SN,@PartID,@QtyOrig,@QtyNew,@Qty,@LocOrig,@LocNew,@ScannerID,0,@EnteredBy,GETDATE(),@EnteredBy,GETDATE());"
@@ -390,7 +390,7 @@ Public Class frmShipmentLoadTxfr
                             cm.Parameters("@LocNew").Value = ""
                             cm.Parameters("@ScannerID").Value = frmMainMenu.ScannerID
                             cm.Parameters("@EnteredBy").Value = frmMainMenu.CurrentUser
-                            cm.Parameters("@LocationID").Value = LocBO
+                            cm.Parameters("@LocationID").Value = LocTo
                             cm.ExecuteNonQuery()
 
                             txtSN.Text = ""
@@ -447,28 +447,27 @@ Public Class frmShipmentLoadTxfr
                             ' because the loop exits on the match.
                             If dt.Rows(x)(2) > 0 And FirstStop = True And dt.Rows(x)(7) <> PartID Then
                                 FirstStop = False
-                                CurrentItem = dt.Rows(x)(0).ToString
+                                PreviousStop = dt.Rows(x)(0).ToString
                             End If
 
-                            ' Rows for this part keep overwriting tmpLoadItemIDLo until one with
-                            ' pieces still needed is found. Complete then means pieces remain on
-                            ' that row.
+                            ' Rows for this part keep overwriting LoadItemID until one with
+                            ' pieces still needed is found, which sets LoadQtyNeeded.
                             If PartID = GetValue(dt.Rows(x)(7)) Then
                                 'We found the pickitem id
-                                tmpLoadItemIDLo = GetValue(dt.Rows(x)(6)) '6 is the load item ID in the datatable
-                                ItemNum = dt.Rows(x)(0).ToString
+                                LoadItemID = GetValue(dt.Rows(x)(6)) '6 is the load item ID in the datatable
+                                StopNum = dt.Rows(x)(0).ToString
                                 If GetValue(dt.Rows(x)(2)) > 0 Then
-                                    Complete = True
+                                    LoadQtyNeeded = True
                                     Exit For
                                 End If
                             End If
                         Next
 
                         ' Zero means no row in dt has this part.
-                        If tmpLoadItemIDLo = 0 Then
+                        If LoadItemID = 0 Then
                             MessageBox.Show("This Part was not found on this load.", "Part Not Found on Load")
                             txtSN.Text = ""
-                        ElseIf Complete = False Then
+                        ElseIf LoadQtyNeeded = False Then
                             MessageBox.Show("Part was found on Load but all quantities have already beend scanned.", "Part Quantity Already Loaded")
                             txtSN.Text = ""
                         Else
@@ -483,8 +482,8 @@ Public Class frmShipmentLoadTxfr
                             Else
                                 ' Warns only when an earlier row for another part still needs
                                 ' pieces and its column 0 value differs from the matched row's.
-                                If FirstStop = False And CurrentItem <> ItemNum Then
-                                    result = MessageBox.Show("A previous stop (" & CurrentItem & ") has not been fully loaded. Do you want to load this piece (stop " & ItemNum & ") any way?", "Stop Not Complete", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+                                If FirstStop = False And PreviousStop <> StopNum Then
+                                    result = MessageBox.Show("A previous stop (" & PreviousStop & ") has not been fully loaded. Do you want to load this piece (stop " & StopNum & ") any way?", "Stop Not Complete", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                                 End If
 
                                 If result = DialogResult.Yes Then
@@ -498,10 +497,10 @@ Public Class frmShipmentLoadTxfr
                                     SQL += " UPDATE LoadItems SET ShipQty=ISNULL(ShipQty,0)+1,EditedDate=GETDATE() WHERE ID=@LoadItemID;"
                                     cm.CommandText = SQL
                                     cm.Parameters("@SN").Value = txtSN.Text
-                                    cm.Parameters("@LoadItemID").Value = tmpLoadItemIDLo
+                                    cm.Parameters("@LoadItemID").Value = LoadItemID
                                     cm.Parameters.Add(New SqlParameter("@PartType", SqlDbType.VarChar)).Value = "FG"
                                     cm.Parameters.Add(New SqlParameter("@TranType", SqlDbType.VarChar)).Value = "SL"
-                                    cm.Parameters.Add(New SqlParameter("@TranID", SqlDbType.BigInt)).Value = tmpLoadItemIDLo
+                                    cm.Parameters.Add(New SqlParameter("@TranID", SqlDbType.BigInt)).Value = LoadItemID
                                     cm.Parameters("@PartID").Value = PartID
                                     cm.Parameters.Add(New SqlParameter("@QtyOrig", SqlDbType.Float)).Value = 1
                                     cm.Parameters.Add(New SqlParameter("@QtyNew", SqlDbType.Float)).Value = 0
@@ -513,7 +512,7 @@ Public Class frmShipmentLoadTxfr
                                     cm.ExecuteNonQuery()
 
                                     'Write increase in scan qty
-                                    UpdatePartQtyShort(PartID, LocPicture, "Ship Load Transfer", tmpLoadItemIDLo, 0, 1, 0)
+                                    UpdatePartQtyShort(PartID, LocFrom, "Ship Load Transfer", LoadItemID, 0, 1, 0)
 
                                     SQL = "INSERT INTO ScanDataLog (PartType,TranType,TranDate,LocationID,TranID,SN,PartID,QtyOrig,QtyNew,Qty,LocOrig,LocNew,ScannerID,TxfrLoaded,EnteredBy,EnteredDate,EditedBy,EditedDate) "
                                     SQL += " VALUES (@PartType,@TranType,GETDATE(),@LocationID,@TranID,@SN,@PartID,@QtyOrig,@QtyNew,@Qty,@LocOrig,@LocNew,@ScannerID,0,@EnteredBy,GETDATE(),@EnteredBy,GETDATE());"
@@ -534,11 +533,11 @@ Public Class frmShipmentLoadTxfr
                                     ' Qty +1. The -1 row is what ScanQty counts, so QtyNeeded for
                                     ' the transfer line drops by 1 until the rows are marked
                                     ' TxfrLoaded.
-                                    cm.Parameters("@LocationID").Value = LocPicture
+                                    cm.Parameters("@LocationID").Value = LocFrom
                                     cm.ExecuteNonQuery()
 
                                     'Write increase in scan qty
-                                    UpdatePartQtyShort(PartID, LocBO, "Ship Load Transfer", tmpLoadItemIDLo, 0, 1, 0)
+                                    UpdatePartQtyShort(PartID, LocTo, "Ship Load Transfer", LoadItemID, 0, 1, 0)
 
                                     SQL = "INSERT INTO ScanDataLog (PartType,TranType,TranDate,LocationID,TranID,SN,PartID,QtyOrig,QtyNew,Qty,LocOrig,LocNew,ScannerID,TxfrLoaded,EnteredBy,EnteredDate,EditedBy,EditedDate) "
                                     SQL += " VALUES (@PartType,@TranType,GETDATE(),@LocationID,@TranID,@SN,@PartID,@QtyOrig,@QtyNew,@Qty,@LocOrig,@LocNew,@ScannerID,0,@EnteredBy,GETDATE(),@EnteredBy,GETDATE());"
@@ -555,7 +554,7 @@ Public Class frmShipmentLoadTxfr
                                     cm.Parameters("@LocNew").Value = ""
                                     cm.Parameters("@ScannerID").Value = frmMainMenu.ScannerID
                                     cm.Parameters("@EnteredBy").Value = frmMainMenu.CurrentUser
-                                    cm.Parameters("@LocationID").Value = LocBO
+                                    cm.Parameters("@LocationID").Value = LocTo
                                     cm.ExecuteNonQuery()
 
                                     txtSN.Text = ""
@@ -614,7 +613,7 @@ Public Class frmShipmentLoadTxfr
         ' The lookup opens even when no valid row is selected. A part number is filled in only for
         ' a row inside dt.
         Dim rowNum As Long = dgParts.CurrentCell.RowNumber
-        Dim intPartNum As String
+        Dim PartNum As String
 
         'Show the lookup form
         If Lookup IsNot Nothing Then Lookup.Dispose()
@@ -623,8 +622,8 @@ Public Class frmShipmentLoadTxfr
 
         'Get the part number
         If rowNum >= 0 And rowNum < dt.Rows.Count Then
-            intPartNum = dt.Rows(rowNum)(3).ToString 'Get Part Number
-            Lookup.txtPartNumber.Text = intPartNum
+            PartNum = dt.Rows(rowNum)(3).ToString 'Get Part Number
+            Lookup.txtPartNumber.Text = PartNum
             'Run search function in look up
             Lookup.FindPart()
         End If
@@ -638,9 +637,7 @@ Public Class frmShipmentLoadTxfr
         Dim LoadItemID As String = ""
         Dim result As DialogResult
         Dim resultMessage As String
-        Dim ShipLoadID As Long
-        Dim resultMessage2 As String
-        Dim ShipLoadID2 As Long
+        Dim RowIndex As Long
 
         If rowNum >= 0 And dt.Rows.Count > 0 Then
             ' Only rows with pieces still needed or a back order qty can be changed.
@@ -663,9 +660,9 @@ Public Class frmShipmentLoadTxfr
                         End If
                         ' The row index is saved and restored because LoadShipload rebinds the
                         ' grid. The reload happens even when ChangeBOQty reports an error.
-                        ShipLoadID = dgParts.CurrentRowIndex
+                        RowIndex = dgParts.CurrentRowIndex
                         LoadShipload(txtLoadID2.Text)
-                        dgParts.CurrentRowIndex = ShipLoadID
+                        dgParts.CurrentRowIndex = RowIndex
                     Else
                         MessageBox.Show("Cannot increase Back Order when no parts are needed.", "Cannot Change BO Qty")
                     End If
@@ -673,14 +670,14 @@ Public Class frmShipmentLoadTxfr
                     ' For example, BO 1 becomes 0, while a request at BO 0 is refused.
                     If CDbl(dt.Rows(rowNum)(8)) - 1 >= 0 Then
                         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
-                        resultMessage2 = ChangeBOQty(PartID, LoadItemID, CDbl(dt.Rows(rowNum)(8)) - 1)
+                        resultMessage = ChangeBOQty(PartID, LoadItemID, CDbl(dt.Rows(rowNum)(8)) - 1)
                         System.Windows.Forms.Cursor.Current = Cursors.Default
-                        If resultMessage2 <> "" Then
-                            MessageBox.Show("Unable to change BO Qty. Reason: " & resultMessage2, "Error")
+                        If resultMessage <> "" Then
+                            MessageBox.Show("Unable to change BO Qty. Reason: " & resultMessage, "Error")
                         End If
-                        ShipLoadID2 = dgParts.CurrentRowIndex
+                        RowIndex = dgParts.CurrentRowIndex
                         LoadShipload(txtLoadID2.Text)
-                        dgParts.CurrentRowIndex = ShipLoadID2
+                        dgParts.CurrentRowIndex = RowIndex
                     Else
                         MessageBox.Show("Cannot change Back Order Qty to negative.", "Cannot Change BO Qty")
                     End If
