@@ -83,22 +83,22 @@ Public Class frmCheckInMT
     End Sub
 
     Private Sub ProcessBC(ByVal BC As String)
-        Dim vBC As String
-        Dim TBC As String
+        Dim Header As String
+        Dim Ticket As String
         ' Input of 2 characters or fewer is rejected, even if it is exactly the header.
         If Len(BC) > 2 Then
 
-            vBC = Strings.Left(BC, 2)
-            If vBC = frmMainMenu.MT_HEADER Then
+            Header = Strings.Left(BC, 2)
+            If Header = frmMainMenu.MT_HEADER Then
                 ' Drop the 2-character header and then any leading zeros, e.g. header + "000123"
                 ' gives "123". A remainder of all zeros ends up as an empty string.
-                TBC = Strings.Right(BC, Len(BC) - 2)
+                Ticket = Strings.Right(BC, Len(BC) - 2)
 
-                Do While Mid(TBC, 1, 1) = "0"
-                    TBC = Mid(TBC, 2, TBC.Length - 1)
+                Do While Mid(Ticket, 1, 1) = "0"
+                    Ticket = Mid(Ticket, 2, Ticket.Length - 1)
                 Loop
 
-                txtSN.Text = TBC
+                txtSN.Text = Ticket
                 LoadSNData(txtSN.Text)
             Else
                 txtSN.Text = BC
@@ -141,7 +141,7 @@ Public Class frmCheckInMT
         Dim myConnection As New SqlConnection
         Dim myCommand As New SqlCommand
         Dim myData As SqlDataReader
-        Dim strRecordString As String = ""
+        Dim PartID As String = ""
         Dim strSQL As String = ""
         Dim Qty As String = ""
         Try
@@ -162,15 +162,15 @@ Public Class frmCheckInMT
                 ' Replace what was scanned with the ticket ID, so the check-in always sends the ID
                 ' even when an ALU was scanned.
                 txtSN.Text = CStr(myData.Item("ID"))
-                strRecordString = CStr(myData.Item("PartID"))
+                PartID = CStr(myData.Item("PartID"))
                 Qty = CStr(myData.Item("qty"))
             End If
             myData.Close()
 
             ' An empty PartID counts as not found, and all the fields are cleared so no stale
             ' quantity remains.
-            If strRecordString <> "" Then
-                txtPartID.Text = strRecordString
+            If PartID <> "" Then
+                txtPartID.Text = PartID
                 txtMasterTicketQty.Text = Qty
                 txtCheckInQty.Text = ""
             Else

@@ -87,11 +87,11 @@ Public Class frmCheckOutMT
             ' removed, so header + "000123" gives "123". If only zeros follow the header, the
             ' serial becomes empty.
             If Microsoft.VisualBasic.Left(BC, 2) = frmMainMenu.MT_HEADER Then
-                Dim MT_Header_Line As String = Microsoft.VisualBasic.Right(BC, Len(BC) - 2)
-                While Mid(MT_Header_Line, 1, 1) = "0"
-                    MT_Header_Line = Mid(MT_Header_Line, 2, MT_Header_Line.Length - 1)
+                Dim Ticket As String = Microsoft.VisualBasic.Right(BC, Len(BC) - 2)
+                While Mid(Ticket, 1, 1) = "0"
+                    Ticket = Mid(Ticket, 2, Ticket.Length - 1)
                 End While
-                txtSN.Text = MT_Header_Line
+                txtSN.Text = Ticket
                 LoadSNData(txtSN.Text)
             Else
                 txtSN.Text = BC

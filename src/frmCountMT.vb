@@ -89,7 +89,7 @@ Public Class frmCountMT
         Dim conn As New SqlClient.SqlConnection
         Dim cmd As New SqlClient.SqlCommand
         Dim dr As SqlClient.SqlDataReader
-        Dim MyString As String = ""
+        Dim SQL As String = ""
         Dim PartID As String = ""
         Dim IsFabric As Boolean = False
         Dim Qty As String = ""
@@ -102,9 +102,9 @@ Public Class frmCountMT
 
             ' Matches either the ticket ID as text or the ALU. Qty is forced to 0 for non-fabric
             ' parts, and a part with no category counts as non-fabric.
-            MyString = "SELECT PartID,CASE WHEN PartCategory.Fabric=1 THEN PartSNMasterTicket.Qty ELSE 0 END AS Qty,ISNULL(PartCategory.Fabric,0) AS IsFabric FROM PartSNMasterTicket LEFT JOIN Part ON PartSNMasterTicket.PartID=Part.ID LEFT JOIN PartCategory ON Part.CategoryID=PartCategory.ID WHERE CAST(PartSNMasterTicket.ID AS VARCHAR)=@ID OR PartSNMasterTicket.ALU=@ID"
+            SQL = "SELECT PartID,CASE WHEN PartCategory.Fabric=1 THEN PartSNMasterTicket.Qty ELSE 0 END AS Qty,ISNULL(PartCategory.Fabric,0) AS IsFabric FROM PartSNMasterTicket LEFT JOIN Part ON PartSNMasterTicket.PartID=Part.ID LEFT JOIN PartCategory ON Part.CategoryID=PartCategory.ID WHERE CAST(PartSNMasterTicket.ID AS VARCHAR)=@ID OR PartSNMasterTicket.ALU=@ID"
 
-            cmd.CommandText = MyString
+            cmd.CommandText = SQL
             cmd.Parameters.Add(New SqlClient.SqlParameter("@ID", SqlDbType.VarChar)).Value = Sn
 
             dr = cmd.ExecuteReader()
@@ -144,7 +144,7 @@ Public Class frmCountMT
 
     Private Sub ProcessBC(ByVal BC As String)
 
-        Dim MyString As String = ""
+        Dim Ticket As String = ""
 
         ' Both scanned and typed input must be longer than two characters; a two-character value
         ' is rejected before any prefix check.
@@ -152,16 +152,16 @@ Public Class frmCountMT
             '
             If Strings.Left(BC, 2) = frmMainMenu.MT_HEADER Then
                 '
-                MyString = Strings.Right(BC, Len(BC) - 2)
+                Ticket = Strings.Right(BC, Len(BC) - 2)
                 '
                 'Take off zeros from left
-                Do While Mid(MyString, 1, 1) = "0"
+                Do While Mid(Ticket, 1, 1) = "0"
                     ' Drops one leading zero per pass, so "000123" becomes "123"; an all-zero
                     ' value ends up empty and then fails the lookup.
-                    MyString = Mid(MyString, 2, MyString.Length - 1)
+                    Ticket = Mid(Ticket, 2, Ticket.Length - 1)
                 Loop
                 '
-                txtSN.Text = MyString
+                txtSN.Text = Ticket
                 LoadSNData(txtSN.Text)
                 '
                 If txtLocation.Text <> "" And txtSN.Text <> "" Then

@@ -74,19 +74,19 @@ Public Class frmQuantityUpdateMT
     End Sub
 
     Private Sub ProcessBC(ByVal BC As String)
-        Dim TransactionID As String = ""
+        Dim Ticket As String = ""
         ' Any input of two characters or fewer is rejected, including a typed short ticket number.
         If Len(BC) > 2 Then
             ' A scanned barcode is the header plus the ticket number, and may have leading zeros.
             ' For example, header + "001003" becomes "1003". A body of only zeros ends as an empty
             ' string.
             If Microsoft.VisualBasic.Left(BC, 2) = frmMainMenu.MT_HEADER Then
-                TransactionID = Microsoft.VisualBasic.Right(BC, Len(BC) - 2) 'Bypass header
+                Ticket = Microsoft.VisualBasic.Right(BC, Len(BC) - 2) 'Bypass header
 'Remove leading zeros.  If the user entered 1003, they could also be entering a ticket with a leading zero that was scanned
-                While Mid(TransactionID, 1, 1) = "0"
-                    TransactionID = Mid(TransactionID, 2, TransactionID.Length - 1)
+                While Mid(Ticket, 1, 1) = "0"
+                    Ticket = Mid(Ticket, 2, Ticket.Length - 1)
                 End While
-                txtSN.Text = TransactionID
+                txtSN.Text = Ticket
                 LoadSNData(txtSN.Text)
             Else
                 txtSN.Text = BC 'Keying in from inside the room or manual entry, this will be the actual ticket number w/o leading 0s, not bc numbers
@@ -132,7 +132,7 @@ Public Class frmQuantityUpdateMT
         Dim CMD As New SqlCommand
         Dim CON As New SqlConnection
         Dim RS As SqlDataReader
-        Dim LocationCMD As String = ""
+        Dim SQL As String = ""
         Dim PartID As String = ""
 
         Dim MasterTicketQty As String = ""
@@ -143,9 +143,9 @@ Public Class frmQuantityUpdateMT
 
             ' The input can match either the ticket ID as text or the ALU. Only the first row is
             ' read, and txtSN is replaced by the stored ID.
-            LocationCMD = "SELECT ID,PartID,Qty FROM PartSNMasterTicket WHERE CAST(ID AS VARCHAR)=@ID OR ALU=@ID"
+            SQL = "SELECT ID,PartID,Qty FROM PartSNMasterTicket WHERE CAST(ID AS VARCHAR)=@ID OR ALU=@ID"
 
-            CMD.CommandText = LocationCMD
+            CMD.CommandText = SQL
             CMD.Parameters.Add(New SqlParameter("@ID", SqlDbType.VarChar)).Value = SN
             RS = CMD.ExecuteReader
             If RS.Read Then
@@ -180,10 +180,10 @@ Public Class frmQuantityUpdateMT
         ' txtPartID is hidden and only filled by a successful lookup, so an update needs a found
         ' ticket.
         If txtSN.Text <> "" And txtPartID.Text <> "" And txtMasterTicketQty.Text <> "" And txtNewQty.Text <> "" And cmbReason.SelectedIndex >= 0 Then
-            Dim MT As String = UpdateQuantityMT(txtSN.Text, txtPartID.Text, txtMasterTicketQty.Text, txtNewQty.Text, CLng(GetValue(CType(cmbReason.SelectedItem, ListItem).ID)))
+            Dim Result As String = UpdateQuantityMT(txtSN.Text, txtPartID.Text, txtMasterTicketQty.Text, txtNewQty.Text, CLng(GetValue(CType(cmbReason.SelectedItem, ListItem).ID)))
             ' An empty return means success. The form is cleared either way.
-            If MT <> "" Then
-                MessageBox.Show("Unable to Check Out Master Ticket. Reason: " & MT, "Error")
+            If Result <> "" Then
+                MessageBox.Show("Unable to Check Out Master Ticket. Reason: " & Result, "Error")
             End If
             ClearForm()
         Else
