@@ -43,14 +43,14 @@ Public Class frmKitCheckOut
     End Sub
 
     Private Sub LoadLocations()
-        Dim sql As New OracleConnection
+        Dim cn As New OracleConnection
         Dim SQLcmd As New OracleCommand
         Dim dr As OracleDataReader
         Try
-            sql.ConnectionString = frmMainMenu.ConnectionString
-            sql.Open()
+            cn.ConnectionString = frmMainMenu.ConnectionString
+            cn.Open()
             SQLcmd.CommandType = CommandType.Text
-            SQLcmd.Connection = sql
+            SQLcmd.Connection = cn
             SQLcmd.CommandText = "SELECT LOC_ID,LOC_DESC FROM LOCS WHERE CHECK_OUT=1 ORDER BY LOC_DESC"
             dr = SQLcmd.ExecuteReader()
             Do While dr.Read()
@@ -59,34 +59,34 @@ Public Class frmKitCheckOut
                 cmbLocation.Items.Add(dr("LOC_DESC"))
                 cmbLocationID.Items.Add(dr("LOC_ID"))
             Loop
-            sql.Commit()
+            cn.Commit()
         Catch ex As OracleException
             MessageBox.Show(ex.ToString)
         Finally
-            sql.Close()
+            cn.Close()
         End Try
     End Sub
 
     Private Sub LoadStatus()
-        Dim sql As New OracleConnection
+        Dim cn As New OracleConnection
         Dim SQLcmd As New OracleCommand
         Dim dr As OracleDataReader
         Try
-            sql.ConnectionString = frmMainMenu.ConnectionString
-            sql.Open()
+            cn.ConnectionString = frmMainMenu.ConnectionString
+            cn.Open()
             SQLcmd.CommandType = CommandType.Text
-            SQLcmd.Connection = sql
+            SQLcmd.Connection = cn
             SQLcmd.CommandText = "SELECT STATUS_ID,STATUS_DESC FROM STATUS WHERE CHECK_OUT=1 ORDER BY STATUS_DESC"
             dr = SQLcmd.ExecuteReader()
             Do While dr.Read()
                 cmbStatus.Items.Add(dr("STATUS_DESC"))
                 cmbStatusID.Items.Add(dr("STATUS_ID"))
             Loop
-            sql.Commit()
+            cn.Commit()
         Catch ex As OracleException
             MessageBox.Show(ex.ToString)
         Finally
-            sql.Close()
+            cn.Close()
         End Try
     End Sub
 

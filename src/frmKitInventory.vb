@@ -15,7 +15,7 @@ Public Class frmKitInventory
     ''' Set while a message box is up, because showing one deactivates and reactivates the form; the
     ''' flag keeps those events from switching the scanner.
     ''' </summary>
-    Private MsgBox As Boolean = False
+    Private MessageShown As Boolean = False
 
     Public Sub EnableScanner()
         Barcode1.EnableScanner = True
@@ -68,11 +68,11 @@ Public Class frmKitInventory
     End Sub
 
     Private Sub frmKitInventory_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
-        If Not MsgBox Then EnableScanner()
+        If Not MessageShown Then EnableScanner()
     End Sub
 
     Private Sub frmCount_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
-        If Not MsgBox Then DisableScanner()
+        If Not MessageShown Then DisableScanner()
     End Sub
 
     Private Sub frmCheckIn_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -105,15 +105,15 @@ Public Class frmKitInventory
                     txtPartNumber.Text = BC
                     CallCount()
                 Else
-                    MsgBox = True
+                    MessageShown = True
                     MessageBox.Show("Invalid Barcode Scanned.", "Invalid BC")
-                    MsgBox = False
+                    MessageShown = False
                 End If
             End If
         Else
-            MsgBox = True
+            MessageShown = True
             MessageBox.Show("Invalid Barcodes Scanned.", "Invalide BC")
-            MsgBox = False
+            MessageShown = False
             ClearForm()
         End If
         Barcode1.EnableScanner = True
@@ -126,21 +126,21 @@ Public Class frmKitInventory
                 ' matched by position.
                 Dim ErrMsg As String = CountKitCarton(dtDate.Value, CStr(cmbLocationID.Items(cmbLocation.SelectedIndex)), txtPartNumber.Text.ToUpper)
                 If ErrMsg <> "" Then
-                    MsgBox = True
+                    MessageShown = True
                     MessageBox.Show("Unable to Count Kit/Carton. Reason: " & ErrMsg, "Error")
-                    MsgBox = False
+                    MessageShown = False
                 End If
                 txtPartNumber.Text = ""
                 txtPartNumber.Focus()
             Else
-                MsgBox = True
+                MessageShown = True
                 MessageBox.Show("Invalid Kit/Carton.", "Invalide BC")
-                MsgBox = False
+                MessageShown = False
             End If
         Else
-            MsgBox = True
+            MessageShown = True
             MessageBox.Show("You must enter a Location and Kit/Carton.", "Invalide BC")
-            MsgBox = False
+            MessageShown = False
         End If
     End Sub
 

@@ -16,7 +16,7 @@ Public Class frmKitInventoryRemove
     ''' MessageBox.Show deactivates the form and activates it again when closed; while this flag is
     ''' set, both handlers leave the scanner as it is.
     ''' </summary>
-    Private MsgBox As Boolean = False
+    Private MessageShown As Boolean = False
 
     Public Sub EnableScanner()
         Barcode1.EnableScanner = True
@@ -31,13 +31,13 @@ Public Class frmKitInventoryRemove
     End Sub
 
     Private Sub frmKitInventoryRemove_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
-        If Not MsgBox Then
+        If Not MessageShown Then
             EnableScanner()
         End If
     End Sub
 
     Private Sub frmCheckIn_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Deactivate
-        If Not MsgBox Then
+        If Not MessageShown Then
             DisableScanner()
         End If
     End Sub
@@ -51,9 +51,9 @@ Public Class frmKitInventoryRemove
         If readerData.Result = Symbol.Results.SUCCESS Then
             ProcessBC(readerData.Text)
         Else
-            MsgBox = True
+            MessageShown = True
             System.Windows.Forms.MessageBox.Show("Error with BC Read: " & readerData.Result.ToString, "BC Error")
-            MsgBox = False
+            MessageShown = False
         End If
     End Sub
 
@@ -66,15 +66,15 @@ Public Class frmKitInventoryRemove
                 txtKit.Text = BC
                 CallCheckIn()
             Else
-                MsgBox = True
+                MessageShown = True
                 System.Windows.Forms.MessageBox.Show("Invalid Barcode Scanned.", "Invalid BC")
-                MsgBox = False
+                MessageShown = False
                 Barcode1.EnableScanner = True
             End If
         Else
-            MsgBox = True
+            MessageShown = True
             System.Windows.Forms.MessageBox.Show("Invalid Barcodes Scanned.", "Invalid BC")
-            MsgBox = False
+            MessageShown = False
             Barcode1.EnableScanner = True
         End If
     End Sub
@@ -90,9 +90,9 @@ Public Class frmKitInventoryRemove
                 ' An empty result means success and the form hides; any other text is the reason
                 ' for refusal.
                 If Not Result = "" Then
-                    MsgBox = True
+                    MessageShown = True
                     System.Windows.Forms.MessageBox.Show("Unable to Remove Carton/Kit. Reason: " & Result, "Error")
-                    MsgBox = False
+                    MessageShown = False
                     Barcode1.EnableScanner = True
                 Else
                     'good
@@ -101,14 +101,14 @@ Public Class frmKitInventoryRemove
                 End If
 
             Else
-                MsgBox = True
+                MessageShown = True
                 System.Windows.Forms.MessageBox.Show("Invalid Carton/Kit Barcode.", "Invalid Info")
-                MsgBox = False
+                MessageShown = False
             End If
         Else
-            MsgBox = True
+            MessageShown = True
             System.Windows.Forms.MessageBox.Show("You must enter Carton/Kit.", "Invalid Info")
-            MsgBox = False
+            MessageShown = False
         End If
     End Sub
 
