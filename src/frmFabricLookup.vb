@@ -79,13 +79,13 @@ Public Class frmFabricLookup
     Public Sub FindPart()
         ' Every "FR" in the text is removed, not just a leading one, so "FR12345" becomes "12345".
         ' It is captured before ClearForm empties the text box.
-        Dim AllWF As String = Replace(txtItem.Text, "FR", "")
+        Dim SN As String = Replace(txtItem.Text, "FR", "")
         ClearForm()
 
         ' Empty input, or input that was only "FR", shows this message without running a query.
-        If AllWF <> "" Then
+        If SN <> "" Then
             Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-            dgParts.DataSource = FabricGetPartDS(AllWF).Tables(0)
+            dgParts.DataSource = FabricGetPartDS(SN).Tables(0)
             dgParts.Update()
             ' The table style applies only when its MappingName matches the returned table's name.
             ' TableStyles(0) is always ts, added in Load, and the width settings assume at least

@@ -187,7 +187,7 @@ Public Class frmTransferFG
         Dim msgResult As DialogResult = DialogResult.Yes
         Dim qty As Double
         Dim SQLstring As String = ""
-        Dim res As Boolean = False
+        Dim SNFound As Boolean = False
         Dim PartID As Long = 0
         Dim TranID As Long = 0
         Dim Shipped As Boolean = False
@@ -221,7 +221,7 @@ Public Class frmTransferFG
                 myCMD.Parameters.Add(New SqlParameter("@LocationID", SqlDbType.BigInt)).Value = GetValue(frmMainMenu.LocationID)
                 myReader = myCMD.ExecuteReader()
                 If myReader.Read = True Then 'SN is valid
-                    res = True
+                    SNFound = True
                     PartID = CLng(myReader.Item("PartID"))
                     Shipped = CBool(myReader.Item("Shipped"))
                     ShipmentID = CLng(myReader.Item("ShipmentID"))
@@ -236,7 +236,7 @@ Public Class frmTransferFG
                 End If
                 myReader.Close()
 
-                If res Then ' Valid SN
+                If SNFound Then ' Valid SN
                     'Put the real SN back in the Gui
                     txtSN.Text = ID
                     myCMD.Parameters("@SN").Value = ID

@@ -163,8 +163,8 @@ Public Class frmTransferFGIn
         Dim sqlRdr As SqlDataReader
         Dim SNID As String = ""
         Dim partid As Long
-        Dim AddlSQL As String = ""
-        Dim DidVar As Boolean = False
+        Dim SQL As String = ""
+        Dim AlreadyAdded As Boolean = False
         Dim result As DialogResult = DialogResult.Yes
         Dim Shipped As Boolean = False
         Dim Deleted As Boolean = False
@@ -215,8 +215,8 @@ Public Class frmTransferFGIn
                     sqlCmd.Parameters.Item("@SN").Value = SNID
                     ' Only scans not yet loaded count, so serials from earlier, loaded transfers
                     ' are not treated as already added.
-                    AddlSQL = "SELECT * FROM ScanDataLog WHERE LocationID=@LocationID AND SN=@SN AND PartType='FG' AND TranType='TX' AND TxfrLoaded=0"
-                    sqlCmd.CommandText = AddlSQL
+                    SQL = "SELECT * FROM ScanDataLog WHERE LocationID=@LocationID AND SN=@SN AND PartType='FG' AND TranType='TX' AND TxfrLoaded=0"
+                    sqlCmd.CommandText = SQL
                     sqlRdr = sqlCmd.ExecuteReader
                     Dim Qty As Double = 0
                     ' An add is logged with Qty 1 and a removal with Qty -1, so the net sum says
@@ -228,21 +228,21 @@ Public Class frmTransferFGIn
                         TranID = CLng(sqlRdr("TranID"))
                     End While
                     If Qty <> 0 Then
-                        DidVar = True
+                        AlreadyAdded = True
                     End If
                     sqlRdr.Close()
                     ' The repeat-scan check runs before the deleted, shipped and scanned checks,
                     ' so a serial already added can always be removed.
-                    If DidVar Then
+                    If AlreadyAdded Then
 
                         result = MessageBox.Show("This Serial Number was already added, do you want to remove it?", "SN Already Added", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                         If result = DialogResult.Yes Then
                             ' This mirrors the add below with the opposite sign (1 here, -1
                             ' there), so the two calls cancel.
                             UpdatePartQtyShort(partid, GetValue(frmMainMenu.LocationID), "Transfer FG In", TranID, 0, 1, 0)
-                            AddlSQL = "INSERT INTO ScanDataLog (PartType,TranType,TranDate,LocationID,TranID,SN,PartID,QtyOrig,QtyNew,Qty,LocOrig,LocNew,ScannerID,TxfrLoaded,EnteredBy,EnteredDate,EditedBy,EditedDate) "
-                            AddlSQL = AddlSQL + " VALUES (@PartType,@TranType,GETDATE(),@LocationID,@TranID,@SN,@PartID,@QtyOrig,@QtyNew,@Qty,@LocOrig,@LocNew,@ScannerID,0,@EnteredBy,GETDATE(),@EnteredBy,GETDATE());"
-                            sqlCmd.CommandText = AddlSQL
+                            SQL = "INSERT INTO ScanDataLog (PartType,TranType,TranDate,LocationID,TranID,SN,PartID,QtyOrig,QtyNew,Qty,LocOrig,LocNew,ScannerID,TxfrLoaded,EnteredBy,EnteredDate,EditedBy,EditedDate) "
+                            SQL = SQL + " VALUES (@PartType,@TranType,GETDATE(),@LocationID,@TranID,@SN,@PartID,@QtyOrig,@QtyNew,@Qty,@LocOrig,@LocNew,@ScannerID,0,@EnteredBy,GETDATE(),@EnteredBy,GETDATE());"
+                            sqlCmd.CommandText = SQL
                             sqlCmd.Parameters("@PartID").Value = partid
                             sqlCmd.Parameters("@SN").Value = txtSN.Text
                             ' These names are added only in this branch or the add branch, never
@@ -317,9 +317,9 @@ Public Class frmTransferFGIn
                         Else
                             ' This is the -1 counterpart of the +1 in the removal path.
                             UpdatePartQtyShort(partid, GetValue(frmMainMenu.LocationID), "Transfer FG In", TranID, 0, -1, 0)
-                            AddlSQL = "INSERT INTO ScanDataLog (PartType,TranType,TranDate,LocationID,TranID,SN,PartID,QtyOrig,QtyNew,Qty,LocOrig,LocNew,ScannerID,TxfrLoaded,EnteredBy,EnteredDate,EditedBy,EditedDate) "
-                            AddlSQL = AddlSQL + " VALUES (@PartType,@TranType,GETDATE(),@LocationID,@TranID,@SN,@PartID,@QtyOrig,@QtyNew,@Qty,@LocOrig,@LocNew,@ScannerID,0,@EnteredBy,GETDATE(),@EnteredBy,GETDATE());"
-                            sqlCmd.CommandText = AddlSQL
+                            SQL = "INSERT INTO ScanDataLog (PartType,TranType,TranDate,LocationID,TranID,SN,PartID,QtyOrig,QtyNew,Qty,LocOrig,LocNew,ScannerID,TxfrLoaded,EnteredBy,EnteredDate,EditedBy,EditedDate) "
+                            SQL = SQL + " VALUES (@PartType,@TranType,GETDATE(),@LocationID,@TranID,@SN,@PartID,@QtyOrig,@QtyNew,@Qty,@LocOrig,@LocNew,@ScannerID,0,@EnteredBy,GETDATE(),@EnteredBy,GETDATE());"
+                            sqlCmd.CommandText = SQL
                             sqlCmd.Parameters("@SN").Value = txtSN.Text
                             sqlCmd.Parameters.Add(New SqlClient.SqlParameter("@PartType", SqlDbType.VarChar)).Value = "FG"
                             sqlCmd.Parameters.Add(New SqlClient.SqlParameter("@TranType", SqlDbType.VarChar)).Value = "TX"

@@ -187,7 +187,7 @@ Partial Public Class frmTransferMT
         Dim Qty As Double
         Dim TransferItemID As Long
         Dim Found As Boolean = False
-        Dim enabled As Boolean = False
+        Dim QtyOpen As Boolean = False
 
         Dim cmd As New SqlClient.SqlCommand
         Dim cn As New SqlClient.SqlConnection
@@ -237,12 +237,12 @@ Partial Public Class frmTransferMT
                         TransferItemID = 0
                         ' Column 6 is matched to the part, and column 5 is read as the item ID. If
                         ' a part is on several rows, the first row with quantity left is used. If
-                        ' none has any left, the last match's ID is kept and enabled stays False.
+                        ' none has any left, the last match's ID is kept and QtyOpen stays False.
                         For ii As Long = 0 To dt.Rows.Count - 1
                             If PartID = GetValue(dt.Rows(ii)(6)) Then
                                 TransferItemID = GetValue(dt.Rows(ii)(5))
                                 If GetValue(dt.Rows(ii)(1)) > 0 Then 'Has qty not scanned yet
-                                    enabled = True
+                                    QtyOpen = True
                                     Exit For
                                 End If
                             End If
@@ -251,7 +251,7 @@ Partial Public Class frmTransferMT
                         If TransferItemID = 0 Then 'Part in th wrong location
                             MessageBox.Show("This Part was not found on this Transfer.", "Part Not Found on Load")
                             txtSN.Text = ""
-                        ElseIf enabled = False Then
+                        ElseIf QtyOpen = False Then
                             MessageBox.Show("Part was found on Transfer but all quantities have already beend scanned.", "Part Quantity Already Scanned")
                             txtSN.Text = ""
                         Else
