@@ -41,7 +41,7 @@ Public Class frmCheckIn
                     BC = rData.Text
                     ProcessBC(BC)
                 ' This result code is ignored without a message; reading is still restarted below.
-                Case CType(-1610612707, Symbol.Results)
+                Case CType(&HA000001D, Symbol.Results)
                 Case Else
                     MessageBox.Show("Error with BC Read: " + rData.Result.ToString(), "BC Error")
             End Select
